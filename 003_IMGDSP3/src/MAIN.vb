@@ -94,7 +94,7 @@ Public Class MAIN
         Select Case MODE
             Case 1
                 ' ========== クリップボードから複数イメージファイルの取得 ==========
-                If Clipboard.ContainsFileDropList Then
+                If Clipboard.ContainsFileDropList AndAlso Clipboard.GetFileDropList() IsNot Nothing Then
                     Dim strFileList As StringCollection = _
                         Clipboard.GetFileDropList()
                     Dim aFileName As String
@@ -105,6 +105,13 @@ Public Class MAIN
                         aStr = aFileName
                         ListBox1.Items.Add(aStr)
                     End While
+                End If
+                ' Under Mono a file list from another process arrives only as text, one path a line.
+                If ListBox1.Items.Count = 0 AndAlso Clipboard.ContainsText Then
+                    For Each aStr In Clipboard.GetText().Split(New Char() {vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+                        If aStr.StartsWith("file://") Then aStr = New Uri(aStr).LocalPath
+                        ListBox1.Items.Add(aStr)
+                    Next
                 End If
             Case 2
                 If Len(Microsoft.VisualBasic.Command()) > 0 Then
@@ -577,6 +584,8 @@ Public Class MAIN
         ' shown, so the exception goes to the caller.
         PFS = New FileStream(ListBox1.Items(SELNO), FileMode.Open, FileAccess.Read)
         PIC0.Image = Image.FromStream(PFS)
+        ' Mono does not auto-size a hidden PictureBox; the fit and scroll math read PIC0's size.
+        PIC0.Size = PIC0.Image.Size
         PFS.Close()
         PFS.Dispose()
     End Sub
@@ -792,7 +801,7 @@ Public Class MAIN
             For I1 = 1 To Len(F1name)
                 ' Chr(92) is a backslash. ZP ends at the last one, so the title shows only the
                 ' file name.
-                If Mid(F1name, I1, 1) = Chr(92) Then
+                If Mid(F1name, I1, 1) = Chr(92) Or Mid(F1name, I1, 1) = "/" Then
                     ZP = I1
                 End If
             Next

@@ -1,0 +1,66 @@
+' Helpers the tests share: the forms are global default instances, so the tests run one at a time.
+Imports System.Reflection
+
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
+Module TestSupport
+
+    ''' <summary>Lets the forms' timers and queued events run for a while.</summary>
+    Public Sub Pump(ByVal ms As Integer)
+        Dim until As Date = Now.AddMilliseconds(ms)
+        Do
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        Loop While Now < until
+    End Sub
+
+    ''' <summary>Calls a handler or routine of a form by name, as its event would.</summary>
+    Public Function CallMember(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Dim m As MethodInfo = target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
+        Try
+            Return m.Invoke(target, args)
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+    ''' <summary>Reads a private field of a form.</summary>
+    Public Function FieldOf(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(target)
+    End Function
+
+    ''' <summary>Answers the next modal dialog the code opens: when a form of that type is shown,
+    ''' runs answer on it, as a user at the window would.</summary>
+    Public Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T))
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms
+                                    If TypeOf f Is T AndAlso f.Visible Then
+                                        tm.Stop()
+                                        tm.Dispose()
+                                        answer(DirectCast(f, T))
+                                        Exit For
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+    End Sub
+
+    ''' <summary>Makes a small image file of the given size.</summary>
+    Public Function MakeImage(ByVal path As String, ByVal w As Integer, ByVal h As Integer, ByVal c As Color) As String
+        Using b As New Bitmap(w, h)
+            Using g = Graphics.FromImage(b)
+                g.Clear(c)
+            End Using
+            b.Save(path, If(path.ToLower.EndsWith(".bmp"), Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Jpeg))
+        End Using
+        Return path
+    End Function
+
+    Public Function TempDir() As String
+        Dim d = IO.Path.Combine(IO.Path.GetTempPath(), "ist" & Guid.NewGuid().ToString("N").Substring(0, 8))
+        IO.Directory.CreateDirectory(d)
+        Return d
+    End Function
+
+End Module
