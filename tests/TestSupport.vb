@@ -57,6 +57,9 @@ Module TestSupport
         Return path
     End Function
 
+    ''' <summary>The program folder out/System that the build fills (PRGDIR).</summary>
+    Public ReadOnly SystemDir As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../out/System"))
+
     Public Function TempDir() As String
         Dim d = IO.Path.Combine(IO.Path.GetTempPath(), "ist" & Guid.NewGuid().ToString("N").Substring(0, 8))
         IO.Directory.CreateDirectory(d)
