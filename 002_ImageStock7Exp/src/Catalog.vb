@@ -141,7 +141,7 @@ Public Class Catalog
         FDIR = Microsoft.VisualBasic.Left(CA, CN0 - 1)
 
         IMGLOAD = 0
-        PIC0.Image = Image.FromFile(CA)
+        PIC0.Image = Image.FromFile(Replace(CA, "\", IO.Path.DirectorySeparatorChar))
         PICX = PIC0.Image.Width
         PICY = PIC0.Image.Height
 
@@ -481,7 +481,7 @@ L0:
         IMGSAVE = 0
         On Error GoTo L0
         If Len(TX2.Text) > 0 Then
-            PIC1.Image.Save(TX2.Text & ".ctg")
+            PIC1.Image.Save(Replace(TX2.Text & ".ctg", "\", IO.Path.DirectorySeparatorChar))
             IMGSAVE = 1
         End If
         Exit Function
@@ -496,8 +496,8 @@ L0:
         IMGSAVE1 = 0
         On Error GoTo L0
         If Len(TX2.Text) > 0 Then
-            PIC0.Image.Save(TX2.Text & ".jpg")
-            PIC1.Image.Save(TX2.Text & ".ctg")
+            PIC0.Image.Save(Replace(TX2.Text & ".jpg", "\", IO.Path.DirectorySeparatorChar))
+            PIC1.Image.Save(Replace(TX2.Text & ".ctg", "\", IO.Path.DirectorySeparatorChar))
             IMGSAVE1 = 1
         End If
         Exit Function
@@ -515,7 +515,7 @@ L0:
         On Error GoTo L0
         If Len(TX2.Text) > 0 Then
             IX = IS標準Module1.NEWTIME() & ".ctg"
-            PIC1.Image.Save(TX3.Text & IX)
+            PIC1.Image.Save(Replace(TX3.Text & IX, "\", IO.Path.DirectorySeparatorChar))
             IS標準Module1.IFNAME = TX3.Text & IX
             IMGSAVE2 = 1
         End If

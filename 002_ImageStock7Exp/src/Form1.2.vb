@@ -385,8 +385,8 @@ JIKKOU7:
                 fname2 = ListBox4.Items(jibunNo)
                 jibun = Microsoft.VisualBasic.Left(FNAME, Len(FNAME) - 4) & ".ctg"
                 BITCOUNT = Catalog.IMGLOAD(fname2 & "\" & FNAME, MD)
-                If MD > 0 Then Catalog.PIC0.Image.Save(WORKDIR(窓NO) & "\" & FNAME)
-                Catalog.PIC1.Image.Save(WORKDIR(窓NO) & "\" & jibun) '拡大画作成
+                If MD > 0 Then Catalog.PIC0.Image.Save(Replace(WORKDIR(窓NO) & "\" & FNAME, "\", IO.Path.DirectorySeparatorChar))
+                Catalog.PIC1.Image.Save(Replace(WORKDIR(窓NO) & "\" & jibun, "\", IO.Path.DirectorySeparatorChar)) '拡大画作成
                 ' Time, size, dimensions and codes are reread because a rotated file differs.
                 ' Columns 5, 6, 7, 9, 10 and 11 are what the block and duplicate matching compare.
                 Fkey = System.IO.File.GetLastWriteTime(fname2 & "\" & FNAME)

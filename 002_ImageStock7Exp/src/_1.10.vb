@@ -279,7 +279,7 @@ Partial Public Class 窓1
         ' The viewer is started only when at least one file was found; the selection is cleared in
         ' either case.
         If CL.Count > 0 Then
-            Clipboard.SetFileDropList(CL)
+            FILELIST_CLIPBOARD(CL)
             System.Diagnostics.Process.Start(PRGDIR & "\IMGDSP3.exe", "CLIPBOARD")    '任意のソフトウェアを立ち上げる。
 
         End If

@@ -308,7 +308,7 @@ Partial Public Class 窓2
             Next
         Next
         If CPBUFF.Count > 0 Then
-            Clipboard.SetFileDropList(CPBUFF)
+            FILELIST_CLIPBOARD(CPBUFF)
 
             System.Diagnostics.Process.Start(PRGDIR & "\IMGDSP3.exe", "CLIPBOARD")
         End If

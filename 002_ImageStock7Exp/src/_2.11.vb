@@ -536,8 +536,8 @@ LOOP6:
                 ' is written to WORKDIR only when MD > 0, and its .ctg is always written there.
                 ' The source folder is still unchanged at this point.
                 n1 = Catalog.IMGLOAD(w6 & "\" & FNAME, MD)
-                If MD > 0 Then Catalog.PIC0.Image.Save(WORKDIR(窓NO) & "\" & FNAME)
-                Catalog.PIC1.Image.Save(WORKDIR(窓NO) & "\" & w1)
+                If MD > 0 Then Catalog.PIC0.Image.Save(Replace(WORKDIR(窓NO) & "\" & FNAME, "\", IO.Path.DirectorySeparatorChar))
+                Catalog.PIC1.Image.Save(Replace(WORKDIR(窓NO) & "\" & w1, "\", IO.Path.DirectorySeparatorChar))
 
                 w2 = IO.File.GetLastWriteTime(w6 & "\" & FNAME)
                 BUFF(4, i).Value = w2

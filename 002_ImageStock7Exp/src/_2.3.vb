@@ -402,7 +402,7 @@ Partial Public Class 窓2
             PBASE.Controls.Add(PICA(K))
             PICA(K).BringToFront()
             PICA(K).ContextMenuStrip = Me.MenuPIC
-            AddHandler PICA(K).Click, AddressOf PIC_Click
+            AddHandler PICA(K).Click, AddressOf PICA_Click
         Next
         For K = 0 To 400
             PICA(K).Location = New System.Drawing.Point(0, 0)

@@ -234,7 +234,7 @@ Public Class 情報表示
                     TX2.Text = 窓1.BUFF("C03", WBUFFNO).Value
                     ' Each dimension keeps its last four characters, padded with spaces. For
                     ' example, 640 becomes " 640".
-                    TX3.Text = Right("    " & 窓1.BUFF("C06", WBUFFNO).Value, 4) & "×" & Right("    " & 窓1.BUFF("C07", WBUFFNO).Value, 4)
+                    TX3.Text = Microsoft.VisualBasic.Right("    " & 窓1.BUFF("C06", WBUFFNO).Value, 4) & "×" & Microsoft.VisualBasic.Right("    " & 窓1.BUFF("C07", WBUFFNO).Value, 4)
                     TX4.Text = 窓1.BUFF("C05", WBUFFNO).Value & " B"
                     TX5.Text = 窓1.BUFF("C04", WBUFFNO).Value
                     TX6.Text = 窓1.BUFF("C13", WBUFFNO).Value
@@ -247,7 +247,7 @@ Public Class 情報表示
                 Case 2
                     TX1.Text = 窓2.BUFF("C01", WBUFFNO).Value
                     TX2.Text = 窓2.BUFF("C03", WBUFFNO).Value
-                    TX3.Text = Right("    " & 窓2.BUFF("C06", WBUFFNO).Value, 4) & "×" & Right("    " & 窓2.BUFF("C07", WBUFFNO).Value, 4)
+                    TX3.Text = Microsoft.VisualBasic.Right("    " & 窓2.BUFF("C06", WBUFFNO).Value, 4) & "×" & Microsoft.VisualBasic.Right("    " & 窓2.BUFF("C07", WBUFFNO).Value, 4)
                     TX4.Text = 窓2.BUFF("C05", WBUFFNO).Value & " B"
                     TX5.Text = 窓2.BUFF("C04", WBUFFNO).Value
                     TX6.Text = 窓2.BUFF("C13", WBUFFNO).Value
