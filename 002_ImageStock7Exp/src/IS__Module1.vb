@@ -2029,7 +2029,6 @@ err_catch:
                     W3 = W3 & "'" & "', "
                     W3 = W3 & "'" & "', "
                     W3 = W3 & "'" & "', "
-                    W3 = W3 & "'" & "', "
                     W3 = W3 & "'" & "' )"
 
                     command.CommandText = W3
@@ -2071,7 +2070,6 @@ err_catch:
                     W3 = W3 & "'" & CStr(WDBPDT(NO, W1, 4)) & "', "
                     W3 = W3 & "'" & CStr(WDBPDT(NO, W1, 5)) & "', "
                     W3 = W3 & "'" & CStr(WDBPDT(NO, W1, 6)) & "', "
-                    W3 = W3 & "'" & "', "
                     W3 = W3 & "'" & "', "
                     W3 = W3 & "'" & "', "
                     W3 = W3 & "'" & "', "
