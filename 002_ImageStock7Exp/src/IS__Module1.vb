@@ -1577,7 +1577,7 @@ err_catch:
         Next
 
         If W.Count > 0 Then
-            Clipboard.SetFileDropList(W)
+            FILELIST_CLIPBOARD(W)
             System.Diagnostics.Process.Start(PRGDIR & "\IMGDSP3.exe", "CLIPBOARD")
         End If
 
@@ -1846,7 +1846,19 @@ err_catch:
     End Sub
 
     ''' <summary>
-    ''' Returns the text after the last backslash: "C:\Root\System" gives "System". With no
+    ''' Puts a file list on the clipboard, with the same paths as text, one a line: under Mono
+    ''' another process receives only the text.
+    ''' </summary>
+    Public Sub FILELIST_CLIPBOARD(ByVal W As Collections.Specialized.StringCollection)
+        Dim DOB As New DataObject
+
+        DOB.SetFileDropList(W)
+        DOB.SetText(String.Join(vbLf, W.Cast(Of String).ToArray()))
+        Clipboard.SetDataObject(DOB, True)
+    End Sub
+
+    ''' <summary>
+    ''' Returns the text after the last backslash or slash: "C:\Root\System" gives "System". With no
     ''' backslash it returns the whole string, and with a trailing backslash it returns "".
     ''' </summary>
     Public Function LastDIR(ByVal DIR As String) As String
@@ -1858,7 +1870,7 @@ err_catch:
         W2 = 0
         LDIR = ""
         For W1 = 1 To Len(DIR)
-            If Mid(DIR, W1, 1) = "\" Then
+            If Mid(DIR, W1, 1) = "\" Or Mid(DIR, W1, 1) = "/" Then
                 W2 = W1
             End If
         Next
