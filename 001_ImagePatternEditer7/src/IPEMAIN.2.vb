@@ -165,7 +165,9 @@ Partial Public Class IPEMAIN
         If Me.WindowState <> FormWindowState.Minimized Then  'メインウィンドウが最小化でない
 
             '拡張リサイズ
-            If PWIDTH > 0 Then
+            ' Below the minimum width the splitter is set by the Resize that restoring the width
+            ' raises; set here it would be out of range and throw.
+            If PWIDTH > 0 And Me.Width >= SYSX Then
                 SC.SplitterDistance = Me.Width - PWIDTH
             End If
 
@@ -181,7 +183,7 @@ Partial Public Class IPEMAIN
 
     End Sub
 
-    Private Sub SC_SplitterMoved(ByVal sender As System.Object, ByVal e As System.Windows.Forms.SplitterEventArgs)
+    Private Sub SC_SplitterMoved(ByVal sender As System.Object, ByVal e As System.Windows.Forms.SplitterEventArgs) Handles SC.SplitterMoved
         If PWIDTH > 0 Then
             SC.SplitterDistance = Me.Width - PWIDTH
         End If

@@ -120,6 +120,9 @@ Partial Public Class IPEPMOVE
     End Sub
     Private Sub DGV2_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles DGV2.DragDrop
         Dim i, j, k As Integer
+        ' A press on the current cell opens its editor, whose commit after the drop would write
+        ' the name back into the cleared source; it is committed first.
+        DGV2.EndEdit()
         ' The target comes from the cursor, not hit-testing, so it relies on the designer's
         ' 120-wide columns and 18-high rows.
         MSCX = CInt(Int((Cursor.Position.X - Me.Location.X - 5) / 120))
