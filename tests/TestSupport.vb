@@ -60,6 +60,25 @@ Module TestSupport
     ''' <summary>The program folder out/System that the build fills (PRGDIR).</summary>
     Public ReadOnly SystemDir As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../out/System"))
 
+    ''' <summary>Starts ImageStock as its start does (MAIN, then 窓1 from MAIN's timer) once, and
+    ''' returns 窓1. PRGDIR is the test's folder: the build copies the data files there.</summary>
+    Public Function StartImageStock() As ImageStock7Exp.窓1
+        ' As the README's start command: the programs it starts find their DLLs in PRGDIR.
+        Environment.SetEnvironmentVariable("MONO_PATH", AppDomain.CurrentDomain.BaseDirectory)
+        For Each w In {"窓1WORK", "窓2WORK"}
+            IO.Directory.CreateDirectory(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, w))
+        Next
+        If ImageStock7Exp.IS標準Module1.WOPENF(1) = 0 Then
+            If Not ImageStock7Exp.My.MyProject.Forms.MAIN.Visible Then ImageStock7Exp.My.MyProject.Forms.MAIN.Show()
+            Dim until As Date = Now.AddSeconds(30)
+            Do While ImageStock7Exp.IS標準Module1.WOPENF(1) = 0 AndAlso Now < until
+                Pump(20)
+            Loop
+            Pump(300)
+        End If
+        Return ImageStock7Exp.My.MyProject.Forms.窓1
+    End Function
+
     Public Function TempDir() As String
         Dim d = IO.Path.Combine(IO.Path.GetTempPath(), "ist" & Guid.NewGuid().ToString("N").Substring(0, 8))
         IO.Directory.CreateDirectory(d)

@@ -249,7 +249,7 @@ Partial Public Class 窓2
     Sub 退避BUFF初期設定()
         Dim ROW As DataGridViewRow
         BKBUFF.SelectAll()
-        For Each ROW In BKBUFF.SelectedRows
+        For Each ROW In BKBUFF.Rows.Cast(Of DataGridViewRow).ToArray()
             ' The new-row placeholder of a DataGridView cannot be removed, so it is skipped.
             If ROW.IsNewRow = False Then
                 BKBUFF.Rows.Remove(ROW)

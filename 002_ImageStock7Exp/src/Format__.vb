@@ -26,7 +26,7 @@ Public Class Format入替
             'DGVのすべての行を選択する
             DGV.SelectAll()
             '選択されている行をDGVから削除する
-            For Each dr In DGV.SelectedRows
+            For Each dr In DGV.Rows.Cast(Of DataGridViewRow).ToArray()
                 If dr.IsNewRow = False Then
                     DGV.Rows.Remove(dr)
                 End If

@@ -649,7 +649,7 @@ err_catch:
         End Select
 
         W3 = -1
-        For W2 = 0 To 400
+        For W2 = 1 To 400
             Select Case 窓NO
                 Case 1
                     CL1 = 窓1.PIC(W2).Left

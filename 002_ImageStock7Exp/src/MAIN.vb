@@ -219,7 +219,7 @@ Public Class MAIN
         Dim r As DataGridViewRow
 
         EDITBUFF.SelectAll()
-        For Each r In EDITBUFF.SelectedRows
+        For Each r In EDITBUFF.Rows.Cast(Of DataGridViewRow).ToArray()
             If r.IsNewRow = False Then
                 EDITBUFF.Rows.Remove(r)
             End If

@@ -236,7 +236,7 @@ Partial Public Class 窓2
 
         Dim targetRow As DataGridViewRow
 
-        For Each targetRow In BUFF.SelectedRows
+        For Each targetRow In BUFF.Rows.Cast(Of DataGridViewRow).ToArray()
             ' The grid's new-row placeholder cannot be removed, so it is skipped.
             If targetRow.IsNewRow = False Then
                 BUFF.Rows.Remove(targetRow)

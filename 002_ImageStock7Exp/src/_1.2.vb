@@ -618,7 +618,7 @@ Partial Public Class 窓1
 
             BLKTBL.SelectAll()
             Dim DGR As DataGridViewRow
-            For Each DGR In BLKTBL.SelectedRows
+            For Each DGR In BLKTBL.Rows.Cast(Of DataGridViewRow).ToArray()
 
                 If Not DGR.IsNewRow Then
                     BLKTBL.Rows.Remove(DGR)

@@ -235,7 +235,7 @@ Partial Public Class 窓1
 
                     ' This is the group shown in panel P; panels past the last group take the Else
                     ' branch.
-                    Q = K + P - 1
+                    Q = BBTBLADR + P - 1
                     If Q < BBTBL.Rows.Count Then
                         J = BBTBL("T02", Q).Value
                         U = BUFF("C02", J).Value

@@ -237,7 +237,7 @@ Partial Public Class 窓1
         Dim BUFFROW As System.Windows.Forms.DataGridViewRow
         BUFF.SelectAll()
         ' The new-row placeholder cannot be removed, so it is skipped.
-        For Each BUFFROW In BUFF.SelectedRows
+        For Each BUFFROW In BUFF.Rows.Cast(Of DataGridViewRow).ToArray()
             If Not BUFFROW.IsNewRow Then
                 BUFF.Rows.Remove(BUFFROW)
             End If

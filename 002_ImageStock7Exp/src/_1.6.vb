@@ -283,7 +283,7 @@ End Sub
         Dim OBJROW As DataGridViewRow
         BKBUFF.SelectAll()
         ' The new-row placeholder cannot be removed, so it is skipped.
-        For Each OBJROW In BKBUFF.SelectedRows
+        For Each OBJROW In BKBUFF.Rows.Cast(Of DataGridViewRow).ToArray()
             If OBJROW.IsNewRow = False Then
                 BKBUFF.Rows.Remove(OBJROW)
             End If

@@ -522,7 +522,7 @@ Partial Public Class 窓2
         A = Me.BLKTBL.RowCount
         If A > 0 Then
             Call Me.BLKTBL.SelectAll()
-            For Each Row As DataGridViewRow In Me.BLKTBL.SelectedRows
+            For Each Row As DataGridViewRow In Me.BLKTBL.Rows.Cast(Of DataGridViewRow).ToArray()
                 If Row.IsNewRow = False Then
                     Me.BLKTBL.Rows.Remove(Row)
                 End If

@@ -79,7 +79,7 @@ Public Class 仮置きトレイ
 
         DGV1.SelectAll()
 
-        For Each M In DGV1.SelectedRows
+        For Each M In DGV1.Rows.Cast(Of DataGridViewRow).ToArray()
             If (M.IsNewRow = False) Then
                 DGV1.Rows.Remove(M)
             End If
@@ -93,7 +93,7 @@ Public Class 仮置きトレイ
 
         DGV2.SelectAll()
 
-        For Each M In DGV2.SelectedRows
+        For Each M In DGV2.Rows.Cast(Of DataGridViewRow).ToArray()
             If (M.IsNewRow = False) Then
                 DGV2.Rows.Remove(M)
             End If
