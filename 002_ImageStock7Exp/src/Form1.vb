@@ -53,7 +53,7 @@ Partial Public Class 窓1
         ' Finds the last backslash so DIRN holds the last folder name. For "C:\IMG\CATS" WPPOS is
         ' 7 and Right takes 4 characters, "CATS"; a drive root such as "C:\" gives "".
         For WI = 1 To Len(DirListBox1.Path)
-            If VB.Mid$(DirListBox1.Path, WI, 1) = "\" Then
+            If VB.Mid$(DirListBox1.Path, WI, 1) = "\" Or VB.Mid$(DirListBox1.Path, WI, 1) = "/" Then
                 WPPOS = WI
             End If
         Next
@@ -427,7 +427,7 @@ Partial Public Class 窓1
             Dim WI As Integer
             Dim WPPOS As Integer = 0
             For WI = 1 To Len(DirListBox1.Path)
-                If VB.Mid$(DirListBox1.Path, WI, 1) = "\" Then
+                If VB.Mid$(DirListBox1.Path, WI, 1) = "\" Or VB.Mid$(DirListBox1.Path, WI, 1) = "/" Then
                     WPPOS = WI
                 End If
             Next
@@ -461,7 +461,7 @@ Partial Public Class 窓1
             FileListBox2.Path = FileListBox1.Path
 
 
-            DirModeCHK(2, 0, FileListBox2.Path)
+            DirModeCHK(1, 0, FileListBox2.Path)
 
             DIRCHECK()
 

@@ -976,7 +976,7 @@ err_catch:
 
         W1 = 0
         For W2 = 1 To Len(WDIR)
-            If Mid(WDIR, W2, 1) = "\" Then
+            If Mid(WDIR, W2, 1) = "\" Or Mid(WDIR, W2, 1) = "/" Then
                 W1 = W2
             End If
         Next
@@ -1061,7 +1061,7 @@ err_catch:
                     End Select
                     W1 = 0
                     For W2 = 1 To Len(WDIR)
-                        If Mid(WDIR, W2, 1) = "\" Then
+                        If Mid(WDIR, W2, 1) = "\" Or Mid(WDIR, W2, 1) = "/" Then
                             W1 = W2
                         End If
                     Next

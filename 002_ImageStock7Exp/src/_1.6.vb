@@ -373,7 +373,7 @@ End Sub
         ADR1 = 0
         ' ADR1 ends at the last backslash; with "C:\A\B" it is 5 and W2 becomes "B".
         For W17 = 1 To Len(DIRCOPYA)
-            If Mid(DIRCOPYA, W17, 1) = "\" Then
+            If Mid(DIRCOPYA, W17, 1) = "\" Or Mid(DIRCOPYA, W17, 1) = "/" Then
                 ADR1 = W17
             End If
         Next

@@ -265,9 +265,16 @@ Namespace VB6
             End Set
         End Property
 
-        ''' <summary>Re-reads the folder.</summary>
+        ''' <summary>Re-reads the folder; the names selected stay selected while still listed (Mono
+        ''' also refreshes the list, e.g. under a MsgBox, between the code's reads of SelectedItems).</summary>
         Public Overrides Sub Refresh()
-            If Not 補充中 AndAlso WPATH <> "" Then 読込()
+            If Not 補充中 AndAlso WPATH <> "" Then
+                Dim 選択 As Object() = SelectedItems.Cast(Of Object)().ToArray()
+                読込()
+                For Each N As Object In 選択
+                    If Items.Contains(N) Then SetSelected(Items.IndexOf(N), True)
+                Next
+            End If
             MyBase.Refresh()
         End Sub
 

@@ -1,0 +1,197 @@
+Imports Xunit
+Imports ImageStock7Exp
+Imports ImageStock7Exp.IS標準Module1
+
+' ImageStock's pane 窓1: its folder, file, selection, sort, layout, block and image jobs through
+' the real 窓1 handlers and IS標準Module1 routines, on folders and images the tests make.
+Public Class Pane1Tests
+    Implements IDisposable
+
+    Private ReadOnly W As 窓1 = StartImageStock()
+    ''' <summary>Texts of the MsgBoxes the code showed.</summary>
+    Private ReadOnly Said As New List(Of String)
+    ''' <summary>Buttons to press on the next MsgBoxes, in turn; the first button when empty.</summary>
+    Private ReadOnly Answers As New Queue(Of String)
+    Private ReadOnly Thrown As New List(Of Exception)
+    Private ReadOnly MsgTimer As New Timer With {.Interval = 50}
+    Private ReadOnly D As String = TempDir()
+
+    Public Sub New()
+        AddHandler Application.ThreadException, AddressOf OnThrown
+        AddHandler MsgTimer.Tick, Sub()
+                                      For Each m As Form In Application.OpenForms
+                                          If m.GetType().Name = "MessageBoxForm" AndAlso m.Visible Then
+                                              Said.Add(CStr(FieldOf(m, "msgbox_text")))
+                                              Dim bs = m.Controls.OfType(Of Button)()
+                                              Dim a = If(Answers.Count > 0, Answers.Dequeue(), "")
+                                              Dim b = If(bs.FirstOrDefault(Function(x) x.Text.Replace("&", "") = a), bs.First())
+                                              b.PerformClick()
+                                              Exit For
+                                          End If
+                                      Next
+                                  End Sub
+        MsgTimer.Start()
+    End Sub
+
+    Private Sub OnThrown(ByVal sender As Object, ByVal e As Threading.ThreadExceptionEventArgs)
+        Thrown.Add(e.Exception)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        MsgTimer.Dispose()
+        RemoveHandler Application.ThreadException, AddressOf OnThrown
+        W.TC.SelectedIndex = 0
+        W.DirListBox1.Path = SYSDIR
+        Pump(100)
+    End Sub
+
+    ''' <summary>No handler threw and no error box was shown.</summary>
+    Private Sub NoFaults()
+        Dim f = String.Join(" | ", Thrown.Select(Function(x) x.ToString()).Concat(Said.Where(Function(t) t.Contains("ERROR") OrElse IsNumeric(Left(t, 1)))))
+        Assert.True(f = "", f)
+    End Sub
+
+    Private Function P(ByVal ParamArray parts() As String) As String
+        Return IO.Path.Combine({D}.Concat(parts).ToArray())
+    End Function
+
+    ''' <summary>Opens folder d in the Folders tab and highlights its subfolder sub ("" for none).</summary>
+    Private Sub OpenFolder(ByVal d As String, Optional ByVal [sub] As String = "")
+        W.TC.SelectedIndex = 0
+        W.DirListBox1.Path = d
+        Pump(100)
+        If [sub] <> "" Then
+            W.DirListBox1.SelectedIndex = W.DirListBox1.Items.IndexOf([sub])
+            Pump(100)
+        End If
+    End Sub
+
+    ''' <summary>Answers 名前入力 with the name and OK.</summary>
+    Private Sub NameIs(ByVal name As String)
+        WhenShown(Of 名前入力)(Sub(f)
+                                f.TextBox1.Text = name
+                                f.Button1.PerformClick()
+                            End Sub)
+    End Sub
+
+    Private Sub Menu(ByVal item As String)
+        CallMember(W, item & "ToolStripMenuItem_Click", W, EventArgs.Empty)
+        Pump(100)
+    End Sub
+
+    Private Sub SelectFiles(ByVal ParamArray names() As String)
+        W.FileListBox1.ClearSelected()
+        For Each n In names
+            W.FileListBox1.SetSelected(W.FileListBox1.Items.IndexOf(n), True)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub FolderCreateMakesSubfolderOfHighlighted()
+        IO.Directory.CreateDirectory(P("A"))
+        OpenFolder(D, "A")
+        NameIs("New1")
+        Menu("フォルダ作成")
+        Assert.True(IO.Directory.Exists(P("A", "New1")))
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub FolderCopyPastesIntoHighlightedThenRefusesSameName()
+        IO.Directory.CreateDirectory(P("A"))
+        IO.Directory.CreateDirectory(P("B"))
+        MakeImage(P("A", "a.jpg"), 20, 20, Color.Red)
+        OpenFolder(D, "A")
+        Menu("フォルダコピー")
+        W.DirListBox1.SelectedIndex = W.DirListBox1.Items.IndexOf("B")
+        Pump(100)
+        Menu("フォルダー貼付")
+        Assert.True(IO.File.Exists(P("B", "A", "a.jpg")))
+        Menu("フォルダー貼付")
+        Assert.Contains("移動先に同名のフォルダが存在します。", Said)
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub FolderDeleteRemovesItAllAndShowsParent()
+        IO.Directory.CreateDirectory(P("A", "B"))
+        MakeImage(P("A", "B", "a.jpg"), 20, 20, Color.Red)
+        OpenFolder(P("A"), "B")
+        Answers.Enqueue("OK")
+        Menu("フォルダ削除")
+        Assert.False(IO.Directory.Exists(P("A", "B")))
+        Assert.Equal(P("A"), W.DirListBox1.Path)
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub FolderRenameMovesIt()
+        IO.Directory.CreateDirectory(P("A"))
+        OpenFolder(D, "A")
+        NameIs("Z")
+        Answers.Enqueue("OK")
+        Menu("フォルダ名変更")
+        Assert.True(IO.Directory.Exists(P("Z")))
+        Assert.False(IO.Directory.Exists(P("A")))
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub TabChangeOpensHighlightedFolderForPane1Only()
+        IO.Directory.CreateDirectory(P("S"))
+        IO.File.Copy(IO.Path.Combine(PRGDIR, "_ISconfig.isb"), P("S", "_ISconfig.isb"))
+        OpenFolder(D, "S")
+        ' No 窓2 yet: the Files tab of 窓1 has no business with it.
+        If WOPENF(2) = 0 Then ImageStock7Exp.My.MyProject.Forms.窓2 = Nothing
+        W.TC.SelectedIndex = 2
+        Pump(200)
+        Assert.Equal(P("S"), W.FileListBox1.Path)
+        Assert.Equal(1, W.ISBF)
+        Assert.Null(FieldOf(ImageStock7Exp.My.MyProject.Forms, "m_窓2"))
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub FileCopyPasteOffersNumberedCopyOnClash()
+        IO.Directory.CreateDirectory(P("A"))
+        MakeImage(P("a.jpg"), 20, 20, Color.Red)
+        OpenFolder(D)
+        SelectFiles("a.jpg")
+        Menu("ファイルコピー")
+        OpenFolder(P("A"))
+        Menu("ファイル貼付")
+        Assert.True(IO.File.Exists(P("A", "a.jpg")))
+        Answers.Enqueue("No")
+        Answers.Enqueue("OK")
+        Menu("ファイル貼付")
+        Assert.True(IO.File.Exists(P("A", "a_1.jpg")))
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub FileDeleteRemovesSelected()
+        MakeImage(P("a.jpg"), 20, 20, Color.Red)
+        MakeImage(P("b.jpg"), 20, 20, Color.Red)
+        OpenFolder(D)
+        SelectFiles("a.jpg")
+        Answers.Enqueue("OK")
+        Menu("ファイル削除")
+        Assert.False(IO.File.Exists(P("a.jpg")))
+        Assert.True(IO.File.Exists(P("b.jpg")))
+        Assert.Equal({"b.jpg"}, W.FileListBox1.Items.Cast(Of String))
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub FileRenameRenamesSelected()
+        MakeImage(P("a.jpg"), 20, 20, Color.Red)
+        OpenFolder(D)
+        SelectFiles("a.jpg")
+        NameIs("q.jpg")
+        Answers.Enqueue("OK")
+        Menu("ファイル名変更")
+        Assert.True(IO.File.Exists(P("q.jpg")))
+        NoFaults()
+    End Sub
+
+End Class
