@@ -194,4 +194,136 @@ Public Class Pane1Tests
         NoFaults()
     End Sub
 
+
+    ''' <summary>Makes a.jpg (red 40x30), b.jpg (blue 20x50), c.bmp (green 60x20) in D and shows them as thumbnails.</summary>
+    Private Sub ShowImages()
+        MakeImage(P("a.jpg"), 40, 30, Color.Red)
+        MakeImage(P("b.jpg"), 20, 50, Color.Blue)
+        MakeImage(P("c.bmp"), 60, 20, Color.Green)
+        OpenFolder(D)
+        W.TC.SelectedIndex = 1
+        Pump(300)
+    End Sub
+
+    ''' <summary>Clicks thumbnail n (press and release on its picture), with Shift when shift.</summary>
+    Private Sub ClickImage(ByVal n As Integer, Optional ByVal shift As Boolean = False)
+        Dim e = New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
+        CallMember(W, "PIC_MouseDown", W.PIC(n), e)
+        ' As Control.ModifierKeys gives with Shift held.
+        If shift Then DRGKEY = 2
+        CallMember(W, "PIC_MouseUp", W.PIC(n), e)
+    End Sub
+
+    ''' <summary>The file names of the grid rows, in row order, with each row's selection number.</summary>
+    Private Function Rows() As String
+        Return String.Join(" ", W.BUFF.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("C03").Value & ":" & r.Cells("C08").Value))
+    End Function
+
+    <Fact>
+    Public Sub ClickSelectsAndShiftClickSelectsTheRange()
+        ShowImages()
+        ClickImage(1)
+        Assert.Equal("a.jpg:1 b.jpg:0 c.bmp:0", Rows())
+        Assert.Equal(Color.Pink, W.BUFF.Item(3, 0).Style.BackColor)
+        ClickImage(3, shift:=True)
+        Assert.Equal("a.jpg:1 b.jpg:2 c.bmp:3", Rows())
+        Assert.Equal(3, W.INSEL)
+        ClickImage(2)
+        Assert.Equal("a.jpg:1 b.jpg:0 c.bmp:2", Rows())
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub SelectAllThenClearAll()
+        ShowImages()
+        Menu("全選択")
+        Assert.Equal("a.jpg:1 b.jpg:2 c.bmp:3", Rows())
+        Menu("選択解除")
+        Assert.Equal("a.jpg:0 b.jpg:0 c.bmp:0", Rows())
+        Assert.Equal(0, W.INSEL)
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub SortByNameThenByWidth()
+        MakeImage(P("z.jpg"), 10, 10, Color.Red)
+        MakeImage(P("m.jpg"), 30, 30, Color.Red)
+        MakeImage(P("b.jpg"), 20, 20, Color.Red)
+        OpenFolder(D)
+        W.TC.SelectedIndex = 1
+        Pump(300)
+        Dim order = Function() String.Join(" ", W.BUFF.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("C03").Value))
+        W.SORTBOX.SelectedIndex = 3
+        Pump(100)
+        Assert.Equal("b.jpg m.jpg z.jpg", order())
+        W.SORTBOX.SelectedIndex = 6
+        Pump(100)
+        Assert.Equal("z.jpg b.jpg m.jpg", order())
+        Assert.Equal("z.jpg", W.TXNA(1).Text)
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub LayoutsChangeThumbnailSize()
+        ShowImages()
+        Dim w64 = W.PICB(1).Width
+        CallMember(W, "ToolStripMenuItem3_Click", W, EventArgs.Empty)
+        Assert.Equal(w64 + 32, W.PICB(1).Width)
+        CallMember(W, "ToolStripMenuItem4_Click", W, EventArgs.Empty)
+        Assert.Equal(w64 + 64, W.PICB(1).Width)
+        Assert.Equal(W.PICB(1).Width, W.PICB(2).Left)
+        CallMember(W, "ToolStripMenuItem2_Click", W, EventArgs.Empty)
+        Assert.Equal(w64, W.PICB(1).Width)
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub FormatLoadReadsThePatterns()
+        Menu("Format読込")
+        Assert.Contains("パターンデータISBファイルを読込ました", Said)
+        Assert.Equal("□128", DBPNAME(3))
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub BlockRegisterJoinsSelectionAndReleaseSplitsIt()
+        ShowImages()
+        If W.BLKINF = 0 Then CallMember(W, "BLKIN_Click", W, EventArgs.Empty)
+        ClickImage(1)
+        ClickImage(3)
+        Menu("BLK登録")
+        Dim c02 = Function(n As String) W.BUFF.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("C03").Value = n).Cells("C02").Value
+        Assert.Equal(c02("a.jpg"), c02("c.bmp"))
+        Assert.NotEqual(c02("a.jpg"), c02("b.jpg"))
+        ClickImage(1)
+        Menu("BLK解除")
+        Assert.NotEqual(c02("a.jpg"), c02("c.bmp"))
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub DeleteSelectedImagesRemovesFilesAndRows()
+        ShowImages()
+        ClickImage(2)
+        Answers.Enqueue("OK")
+        Menu("選択画像削除")
+        Assert.False(IO.File.Exists(P("b.jpg")))
+        Assert.Equal("a.jpg:0 c.bmp:0", Rows())
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub LayoutSaveWritesIsbThatLoadReadsBack()
+        ShowImages()
+        W.SORTBOX.SelectedIndex = 6
+        Pump(100)
+        Menu("Dir構成isb保存")
+        Assert.True(IO.File.Exists(P("_ISconfig.isb")))
+        Assert.True(IO.Directory.Exists(P("ISVCatalog")))
+        Menu("Dir構成isb読込")
+        Assert.Equal(3, W.BUFF.Rows.Count)
+        Assert.Equal(1, W.ISBF)
+        NoFaults()
+    End Sub
+
 End Class
