@@ -326,4 +326,68 @@ Public Class Pane1Tests
         NoFaults()
     End Sub
 
+    Private Function Row(ByVal name As String) As DataGridViewRow
+        Return W.BUFF.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("C03").Value = name)
+    End Function
+
+    <Fact>
+    Public Sub RotateAndFlipRewriteTheImageInAPlainFolder()
+        ShowImages()
+        ClickImage(1)
+        Menu("右90回転")
+        Using b As New Bitmap(P("a.jpg"))
+            Assert.Equal(New Size(30, 40), b.Size)
+        End Using
+        Assert.Equal(30, CInt(Row("a.jpg").Cells("C06").Value))
+        Assert.Equal(0, CInt(Row("a.jpg").Cells("C08").Value))
+        Assert.NotNull(W.PIC(1).Image)
+        ' c.bmp: green left half, red right half; flipped left to right.
+        Using b As New Bitmap(60, 20)
+            Using g = Graphics.FromImage(b)
+                g.Clear(Color.Green)
+                g.FillRectangle(Brushes.Red, 30, 0, 30, 20)
+            End Using
+            b.Save(P("c.bmp"), Imaging.ImageFormat.Bmp)
+        End Using
+        ClickImage(3)
+        Menu("左右反転")
+        Using b As New Bitmap(P("c.bmp"))
+            Assert.True(b.GetPixel(5, 10).R > 200)
+        End Using
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub RenameImageInAPlainFolder()
+        ShowImages()
+        ClickImage(2)
+        NameIs("q.jpg")
+        Answers.Enqueue("OK")
+        Menu("名前変更")
+        Assert.True(IO.File.Exists(P("q.jpg")))
+        Assert.False(IO.File.Exists(P("b.jpg")))
+        Assert.Equal("a.jpg:0 q.jpg:0 c.bmp:0", Rows())
+        Assert.True(IO.File.Exists(Row("q.jpg").Cells("C12").Value))
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub SerialRenameNumbersTheSelectionInAPlainFolder()
+        ShowImages()
+        ClickImage(3)
+        ClickImage(1)
+        WhenShown(Of 連番入力)(Sub(f)
+                               f.TextBox1.Text = "p"
+                               f.TextBox2.Text = "01"
+                               f.Button1.PerformClick()
+                           End Sub)
+        Menu("名前連番変更")
+        ' In row order: a.jpg first.
+        Assert.True(IO.File.Exists(P("p01.jpg")))
+        Assert.True(IO.File.Exists(P("p02.bmp")))
+        Assert.Equal("p01.jpg:0 b.jpg:0 p02.bmp:0", Rows())
+        Assert.True(IO.File.Exists(Row("p02.bmp").Cells("C12").Value))
+        NoFaults()
+    End Sub
+
 End Class

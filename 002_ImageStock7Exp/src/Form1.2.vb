@@ -189,7 +189,7 @@ Partial Public Class 窓1
                 End If
                 On Error GoTo JIKKOU7
                 BUFF(3, i).Value = fname1 & sName
-                BUFF(12, i).Value = "\ISVCatalog\" & fname1 & ".ctg"
+                BUFF(12, i).Value = If(Dir(path1 & "\ISVCatalog", FileAttribute.Directory) = "ISVCatalog", "\ISVCatalog", WORKDIR(窓NO)) & "\" & fname1 & ".ctg"
                 BUFF(8, i).Value = 0
                 For j = 0 To 17
                     BUFF(j, i).Style.BackColor = Color.White
@@ -423,7 +423,7 @@ JIKKOU7:
                     Kill(fname2 & "\ISVCatalog\" & jibun)
                 End If
                 If MD > 0 Then FileCopy(WORKDIR(窓NO) & "\" & FNAME, fname1 & "\" & FNAME)
-                If Dir(WORKDIR(窓NO) & "\" & jibun, 0) = jibun Then
+                If Dir(WORKDIR(窓NO) & "\" & jibun, 0) = jibun And Dir(fname1 & "\ISVCatalog", FileAttribute.Directory) = "ISVCatalog" Then
                     FileCopy(WORKDIR(窓NO) & "\" & jibun, fname1 & "\ISVCatalog\" & jibun)
                 End If
                 BUFF(8, i).Value = 0 'SELECTを外す

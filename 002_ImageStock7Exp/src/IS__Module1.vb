@@ -1501,8 +1501,16 @@ err_catch:
                                 ' The new name must keep a three-character extension for the
                                 ' catalog name to match the image.
                                 WFBASE = Left(FNAME, Len(FNAME) - 4)
-                                IO.File.Copy(WFROMDIR & "\ISVCatalog\" & WTO & ".ctg", WTODIR & "\ISVCatalog\" & WFBASE & ".ctg", True)
-                                IO.File.Delete(WFROMDIR & "\ISVCatalog\" & WTO & ".ctg")
+                                ' A plain folder (no ISVCatalog) keeps its catalog in the work folder.
+                                W4 = "\ISVCatalog"
+                                If Dir(WFROMDIR & "\ISVCatalog", FileAttribute.Directory) = "ISVCatalog" Then
+                                    IO.File.Copy(WFROMDIR & "\ISVCatalog\" & WTO & ".ctg", WTODIR & "\ISVCatalog\" & WFBASE & ".ctg", True)
+                                    IO.File.Delete(WFROMDIR & "\ISVCatalog\" & WTO & ".ctg")
+                                Else
+                                    W4 = WORKDIR(窓NO)
+                                    IO.File.Copy(W4 & "\" & WTO & ".ctg", W4 & "\" & WFBASE & ".ctg", True)
+                                    IO.File.Delete(W4 & "\" & WTO & ".ctg")
+                                End If
                             End If
                             Select Case 窓NO
                                 Case 1
@@ -1512,7 +1520,7 @@ err_catch:
                                     ' source folder (17) set equal to target folder (16).
                                     If MODE > 0 Then
                                         窓1.BUFF(3, OLDCNT).Value = FNAME
-                                        窓1.BUFF(12, OLDCNT).Value = "\ISVCatalog\" & WFBASE & ".ctg"
+                                        窓1.BUFF(12, OLDCNT).Value = W4 & "\" & WFBASE & ".ctg"
                                         窓1.BUFF(8, OLDCNT).Value = 0
                                         窓1.BUFF(17, OLDCNT).Value = 窓1.BUFF(16, OLDCNT).Value
                                         窓1.画像表示(0)
@@ -1522,7 +1530,7 @@ err_catch:
                                     窓2.FileListBox1.Refresh()
                                     If MODE > 0 Then
                                         窓2.BUFF(3, OLDCNT).Value = FNAME
-                                        窓2.BUFF(12, OLDCNT).Value = "\ISVCatalog\" & WFBASE & ".ctg"
+                                        窓2.BUFF(12, OLDCNT).Value = W4 & "\" & WFBASE & ".ctg"
                                         窓2.BUFF(8, OLDCNT).Value = 0
                                         窓2.BUFF(17, OLDCNT).Value = 窓2.BUFF(16, OLDCNT).Value
                                         窓2.画像表示(0)
