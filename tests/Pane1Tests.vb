@@ -390,4 +390,51 @@ Public Class Pane1Tests
         NoFaults()
     End Sub
 
+    ''' <summary>Drops the files on the Images tab as another program would; keyState 5 is Shift with the left button.</summary>
+    Private Sub DropFiles(ByVal keyState As Integer, ByVal ParamArray files() As String)
+        Dim data As New DataObject(DataFormats.FileDrop, files)
+        CallMember(W, "PBASE_DragEnter", W.PBASE, New DragEventArgs(data, keyState, 0, 0, DragDropEffects.All, DragDropEffects.None))
+        CallMember(W, "PBASE_DragDrop", W.PBASE, New DragEventArgs(data, keyState, 0, 0, DragDropEffects.All, DragDropEffects.Copy))
+        Pump(100)
+    End Sub
+
+    <Fact>
+    Public Sub DropFromOutsideCopiesWithShiftMovesWithoutAndTakesOnlyImages()
+        ShowImages()
+        Dim o = TempDir()
+        Dim x = MakeImage(IO.Path.Combine(o, "x.jpg"), 30, 30, Color.Red)
+        Dim y = MakeImage(IO.Path.Combine(o, "y.jpg"), 30, 30, Color.Blue)
+        Dim t = IO.Path.Combine(o, "n.txt")
+        IO.File.WriteAllText(t, "n")
+        DropFiles(1, y)
+        Assert.True(IO.File.Exists(P("y.jpg")))
+        Assert.False(IO.File.Exists(y))
+        DropFiles(5, x, t)
+        Assert.True(IO.File.Exists(P("x.jpg")))
+        Assert.True(IO.File.Exists(x))
+        Assert.False(IO.File.Exists(P("n.txt")))
+        Assert.Equal(5, W.BUFF.Rows.Count)
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub DropOfNonImagesDoesNothing()
+        ShowImages()
+        Dim t = IO.Path.Combine(TempDir(), "n.txt")
+        IO.File.WriteAllText(t, "n")
+        DropFiles(1, t)
+        Assert.Empty(Said)
+        Assert.True(IO.File.Exists(t))
+        Assert.Equal(3, W.BUFF.Rows.Count)
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub ImageEditWithNothingSelectedDoesNothing()
+        ShowImages()
+        Menu("画像編集")
+        Assert.False(Application.OpenForms.OfType(Of IMAGEEDIT).Any(Function(f) f.Visible))
+        NoFaults()
+    End Sub
+
 End Class

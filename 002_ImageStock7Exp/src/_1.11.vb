@@ -19,8 +19,10 @@ Partial Public Class 窓1
             End If
         Next I
         ' Column 17 of the first copied row indexes ListBox4 and sets the editor's folder.
-        FileListBox2.Path = ListBox4.Items(MAIN.EDITBUFF.Item(17, 0).Value)
-        EDITDIR = FileListBox2.Path
+        If ECNT > 0 Then
+            FileListBox2.Path = ListBox4.Items(MAIN.EDITBUFF.Item(17, 0).Value)
+            EDITDIR = FileListBox2.Path
+        End If
         ' On first open the editor is shown and flagged, and later calls refresh it through DSP.
         If WOPENF(7) = 0 Then
             If ECNT > 0 Then

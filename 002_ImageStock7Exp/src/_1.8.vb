@@ -180,7 +180,7 @@ Partial Public Class 窓1
         ' These tests are mutually exclusive, so at most one DROPEX handler runs per drop. The two
         ' MDRAG 1 tests together cover every DRGNO. Everything past this block runs only when
         ' PRGMODE > 0.
-        If MDRAG = 0 And DIRF(窓NO) < 2 And DRGNO = 0 Then
+        If MDRAG = 0 And DIRF(窓NO) < 2 And DRGNO = 0 And FCC > 0 Then
             DROPEX1(PTYP, FDT)
         End If
 
@@ -408,7 +408,7 @@ Partial Public Class 窓1
             ' SCC ends at the last backslash. Example: "C:\a\b.jpg" gives SCC 5, FNAME "b.jpg" and
             ' FDIR "C:\a".
             For J = 1 To Len(FDT(BKBUFFC))
-                If Mid(FDT(BKBUFFC), J, 1) = "\" Then
+                If Mid(FDT(BKBUFFC), J, 1) = "\" Or Mid(FDT(BKBUFFC), J, 1) = "/" Then
                     SCC = J
                 End If
             Next
