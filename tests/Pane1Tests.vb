@@ -437,4 +437,14 @@ Public Class Pane1Tests
         NoFaults()
     End Sub
 
+    <Fact>
+    Public Sub FilesTabRowClickSelectsTheImage()
+        ShowImages()
+        W.TC.SelectedIndex = 2
+        Pump(100)
+        CallMember(W.BUFF, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(3, 1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        Assert.Equal("a.jpg:0 b.jpg:1 c.bmp:0", Rows())
+        NoFaults()
+    End Sub
+
 End Class

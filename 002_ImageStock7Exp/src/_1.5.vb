@@ -505,7 +505,7 @@ Partial Public Class 窓1
         MenuListB.Top = MSY
     End Sub
 
-    Private Sub BUFF_CellMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs)
+    Private Sub BUFF_CellMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles BUFF.CellMouseClick
         Select Case DBGF
             Case 0
                 ' Header clicks report row -1 and are ignored.
