@@ -247,9 +247,8 @@ Partial Public Class 窓2
                 ' avoid a name already used in the target folder.
                 w6 = Microsoft.VisualBasic.Strings.Left(FNAME, Len(FNAME) - 4)
 
-                ' Each file step gets its own handler, and every handler ends in Resume Next, so a
-                ' failed copy or delete is skipped and the loop goes on with the next statement.
-                ' The grid is still updated for that row.
+                ' Each file step gets its own handler; a failed copy or delete leaves the sub, so
+                ' the original is not deleted after a failed copy.
                 On Error GoTo LOOP0
                 FileCopy(wa1 & "\" & w4 & w5, wa0 & "\" & w6 & w5)
                 On Error GoTo LOOP1
@@ -272,7 +271,7 @@ Partial Public Class 窓2
                 On Error GoTo LOOP6
 
                 BUFF(3, i).Value = w6 & w5
-                BUFF(12, i).Value = "\ISVCatalog\" & w6 & ".ctg"
+                BUFF(12, i).Value = If(Dir(wa0 & "\ISVCatalog", FileAttribute.Directory) = "ISVCatalog", "\ISVCatalog", WORKDIR(窓NO)) & "\" & w6 & ".ctg"
                 BUFF(8, i).Value = 0
 
                 For j = 0 To 17
@@ -308,12 +307,11 @@ Partial Public Class 窓2
         処理中消去()
         Exit Sub
 
-' wrc counts failures across all six retry handlers together. Only the 101st failure shows a
-' message, and then the count restarts at zero. Up to 100 failures in a row pass without notice.
+' wrc counts failures across all six handlers together; below 100 the sub is left.
 LOOP0:
         If wrc < 100 Then
             wrc = wrc + 1
-            Resume Next
+            Exit Sub
         Else
             MsgBox("[連番変更ERR1]ERR")
             wrc = 0
@@ -323,7 +321,7 @@ LOOP0:
 LOOP1:
         If wrc < 100 Then
             wrc = wrc + 1
-            Resume Next
+            Exit Sub
         Else
             MsgBox("[連番変更ERR2]ERR")
             wrc = 0
@@ -333,7 +331,7 @@ LOOP1:
 LOOP2:
         If wrc < 100 Then
             wrc = wrc + 1
-            Resume Next
+            Exit Sub
         Else
             MsgBox("[連番変更ERR3]ERR")
             wrc = 0
@@ -343,7 +341,7 @@ LOOP2:
 LOOP3:
         If wrc < 100 Then
             wrc = wrc + 1
-            Resume Next
+            Exit Sub
         Else
             MsgBox("[連番変更ERR4]ERR")
             wrc = 0
@@ -353,7 +351,7 @@ LOOP3:
 LOOP4:
         If wrc < 100 Then
             wrc = wrc + 1
-            Resume Next
+            Exit Sub
         Else
             MsgBox("[連番変更ERR5]ERR")
             wrc = 0
@@ -363,7 +361,7 @@ LOOP4:
 LOOP5:
         If wrc < 100 Then
             wrc = wrc + 1
-            Resume Next
+            Exit Sub
         Else
             MsgBox("[連番変更ERR6]ERR")
             wrc = 0
@@ -589,7 +587,7 @@ LOOP6:
 
                 If MD > 0 Then FileCopy(WORKDIR(窓NO) & "\" & FNAME, w5 & "\" & FNAME)
 
-                If Dir(WORKDIR(窓NO) & "\" & w1, FileAttribute.Normal) = w1 Then     'あり
+                If Dir(WORKDIR(窓NO) & "\" & w1, FileAttribute.Normal) = w1 And Dir(w5 & "\ISVCatalog", FileAttribute.Directory) = "ISVCatalog" Then     'あり
                     FileCopy(WORKDIR(窓NO) & "\" & w1, w5 & "\ISVCatalog\" & w1)
                 End If
                 ' The selection flag is cleared per row once its files are replaced.

@@ -43,7 +43,7 @@ Partial Public Class 窓2
         LKTYPE = 0
 
         ERRF = 0
-        If WOPENF(2) > 0 Then
+        If WOPENF(1) > 0 Then
             If INSEL > 0 Then
                 If MDIRF = 0 And 窓1.MDIRF = 0 Then
                     ' Window 1's INSEL value 0 maps to type 3, 1 to type 1, and any other value to

@@ -457,14 +457,14 @@ NEXTIMG:
                                         ' top.
                                         If RX > RY Then
                                             CW = W3
-                                            W5 = Int(PICIN.Height / (PICIN.Width / CW))
+                                            W5 = Int(PICIN.Image.Height / (PICIN.Image.Width / CW))
                                             PIC(PICD).Left = W1
                                             PIC(PICD).Top = W2 + Int((W4 - W5) / 2)
                                             PIC(PICD).Width = W3
                                             PIC(PICD).Height = W5
                                         Else
                                             W5 = W4
-                                            CW = Int(PICIN.Width / (PICIN.Height / W5))
+                                            CW = Int(PICIN.Image.Width / (PICIN.Image.Height / W5))
                                             PIC(PICD).Top = W2
                                             PIC(PICD).Left = W1 + Int((W3 - CW) / 2)
                                             PIC(PICD).Width = CW

@@ -368,7 +368,7 @@ L10:
                 Next
 
                 INSEL = 0 '2013.04/15
-                BUFFBLK初期割当(1)
+                BUFFBLK初期割当(2)
             End If
 
             DSPSW = 1 'ここで再表示 2013.03/16

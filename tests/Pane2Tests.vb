@@ -1,0 +1,156 @@
+Imports Xunit
+Imports ImageStock7Exp
+Imports ImageStock7Exp.IS標準Module1
+
+' Pane 窓2, opened from 窓1's 窓 button, and the windows 情報表示, 仮置きトレイ, Format入替, MultiDIR
+' and 設定 (behind the edition gate, reached by its handlers).
+Public Class Pane2Tests
+    Implements IDisposable
+
+    ''' <summary>Texts of the MsgBoxes the code showed, each answered with its first button.</summary>
+    Private ReadOnly Said As New List(Of String)
+    Private ReadOnly MsgTimer As New Timer With {.Interval = 50}
+    Private ReadOnly Errs As New List(Of Exception)
+    Private ReadOnly OnErr As Threading.ThreadExceptionEventHandler = Sub(s, e) Errs.Add(e.Exception)
+    Private ReadOnly W1 As 窓1 = StartImageStock()
+    Private ReadOnly W As 窓2
+
+    Public Sub New()
+        AddHandler MsgTimer.Tick, Sub()
+                                      For Each m As Form In Application.OpenForms
+                                          If m.GetType().Name = "MessageBoxForm" AndAlso m.Visible Then
+                                              Said.Add(CStr(FieldOf(m, "msgbox_text")))
+                                              m.Controls.OfType(Of Button)().First().PerformClick()
+                                              Exit For
+                                          End If
+                                      Next
+                                  End Sub
+        MsgTimer.Start()
+        AddHandler Application.ThreadException, OnErr
+        CallMember(W1, "SBTN2_Click", W1.SBTN2, EventArgs.Empty)
+        Pump(200)
+        W = ImageStock7Exp.My.MyProject.Forms.窓2
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        MsgTimer.Dispose()
+        RemoveHandler Application.ThreadException, OnErr
+    End Sub
+
+    Private Function ImageFolder() As String
+        Dim d = TempDir()
+        MakeImage(IO.Path.Combine(d, "a.jpg"), 400, 300, Color.Red)
+        MakeImage(IO.Path.Combine(d, "b.jpg"), 200, 500, Color.Blue)
+        MakeImage(IO.Path.Combine(d, "c.bmp"), 640, 200, Color.Green)
+        Return d
+    End Function
+
+    Private Sub ShowImages(ByVal d As String)
+        W.TC.SelectedIndex = 0
+        W.DirListBox1.Path = d
+        Pump(100)
+        W.TC.SelectedIndex = 1
+        Pump(300)
+    End Sub
+
+    Private Sub Click(ByVal n As Integer)
+        CallMember(W, "PICA_Click", W.PICA(n), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+    End Sub
+
+    Private Function Col(ByVal c As String) As String
+        Return String.Join(",", W.BUFF.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(c).Value)))
+    End Function
+
+    Private Sub Dump(ByVal t As String)
+        Console.WriteLine(t & " C00 " & Col("C00") & " C02 " & Col("C02") & " C08 " & Col("C08") & " INSEL " & W.INSEL & " BLKCNT " & W.BLKCNT & " SAID " & String.Join("|", Said) & " ERRS " & String.Join("|", Errs.Select(Function(x) x.ToString())))
+    End Sub
+
+    <Fact>
+    Public Sub Pane1WindowButtonOpensPane2ShowingThumbnails()
+        Assert.True(W.Visible)
+        Assert.Equal(1, WOPENF(2))
+        Dim d = ImageFolder()
+        ShowImages(d)
+        Assert.Equal(3, W.BUFF.Rows.Count)
+        For p = 1 To 3
+            Assert.True(W.PICB(p).Visible)
+        Next
+        Assert.Equal("c.bmp", W.TXNA(3).Text)
+        ' The portrait b.jpg keeps its shape and sits inside its panel, where a click finds it.
+        Assert.True(W.PIC(2).Width < W.PIC(2).Height)
+        Click(2)
+        Assert.Equal("0,1,0", Col("C08"))
+    End Sub
+
+    <Fact>
+    Public Sub BlockReleaseRenumbersPane2Blocks()
+        ShowImages(ImageFolder())
+        Click(1)
+        Click(2)
+        CallMember(W, "BLK登録ToolStripMenuItem_Click", W, EventArgs.Empty)
+        Assert.Equal("1,1,2", Col("C02"))
+        Click(1)
+        CallMember(W, "BLK解除ToolStripMenuItem_Click", W, EventArgs.Empty)
+        Assert.Equal("1,2,3", Col("C02"))
+        Assert.Equal(3, W.BLKCNT)
+    End Sub
+
+    <Fact>
+    Public Sub SerialRenameKeepsOriginalWhenCopyFails()
+        Dim d = ImageFolder()
+        ShowImages(d)
+        Click(1)
+        WhenShown(Of 連番入力)(Sub(f)
+                                  ' A name in a folder that does not exist: the copy fails.
+                                  f.TextBox1.Text = "none\N"
+                                  f.TextBox2.Text = "01"
+                                  f.Button1.PerformClick()
+                              End Sub)
+        CallMember(W, "名前連番変更ToolStripMenuItem_Click", W, EventArgs.Empty)
+        Assert.True(IO.File.Exists(IO.Path.Combine(d, "a.jpg")))
+        Assert.Equal("a.jpg", W.BUFF("C03", 0).Value)
+    End Sub
+
+    <Fact>
+    Public Sub SerialRenameInPlainFolder()
+        Dim d = ImageFolder()
+        ShowImages(d)
+        Click(1)
+        Click(3)
+        WhenShown(Of 連番入力)(Sub(f)
+                                  f.TextBox1.Text = "S"
+                                  f.TextBox2.Text = "07"
+                                  f.Button1.PerformClick()
+                              End Sub)
+        CallMember(W, "名前連番変更ToolStripMenuItem_Click", W, EventArgs.Empty)
+        Assert.True(IO.File.Exists(IO.Path.Combine(d, "S07.jpg")))
+        Assert.True(IO.File.Exists(IO.Path.Combine(d, "S08.bmp")))
+        Assert.False(IO.File.Exists(IO.Path.Combine(d, "a.jpg")))
+        ' The thumbnail stays in the work folder, where C12 points.
+        Assert.True(IO.File.Exists(IO.Path.Combine(PRGDIR, "窓2WORK", "S07.ctg")))
+        Assert.Equal("S07.jpg", W.TXNA(1).Text)
+        Assert.Empty(Errs)
+    End Sub
+
+    <Fact>
+    Public Sub LinkNeedsPane1Open()
+        Dim d = ImageFolder()
+        ShowImages(d)
+        W1.Close()
+        Pump(100)
+        Try
+            Assert.Equal(0, WOPENF(1))
+            Click(1)
+            CallMember(W, "リンク変換ToolStripMenuItem_Click", W, EventArgs.Empty)
+            Assert.Equal({"窓2でリンク先を選択して下さい。"}, Said)
+            Assert.True(IO.File.Exists(IO.Path.Combine(d, "a.jpg")))
+        Finally
+            ' 窓2's 窓 button opens 窓1 again.
+            CallMember(W, "SBTN1_Click", W.SBTN1, EventArgs.Empty)
+            Pump(300)
+        End Try
+        Assert.Equal(1, WOPENF(1))
+        Assert.True(ImageStock7Exp.My.MyProject.Forms.窓1.Visible)
+    End Sub
+
+End Class
