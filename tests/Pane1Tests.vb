@@ -47,7 +47,7 @@ Public Class Pane1Tests
 
     ''' <summary>No handler threw and no error box was shown.</summary>
     Private Sub NoFaults()
-        Dim f = String.Join(" | ", Thrown.Select(Function(x) x.ToString()).Concat(Said.Where(Function(t) t.Contains("ERROR") OrElse IsNumeric(Left(t, 1)))))
+        Dim f = String.Join(" | ", Thrown.Select(Function(x) x.GetType().Name & " " & x.Message & x.StackTrace).Concat(Said.Where(Function(t) InStr(t, "ERROR") > 0 OrElse IsNumeric(Left(t, 1)))))
         Assert.True(f = "", f)
     End Sub
 
@@ -444,6 +444,37 @@ Public Class Pane1Tests
         Pump(100)
         CallMember(W.BUFF, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(3, 1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
         Assert.Equal("a.jpg:0 b.jpg:1 c.bmp:0", Rows())
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub MultiFolderViewTakesEachImageFromItsOwnFolder()
+        IO.Directory.CreateDirectory(P("S"))
+        MakeImage(P("S", "s.jpg"), 30, 30, Color.Blue)
+        MakeImage(P("a.jpg"), 30, 30, Color.Red)
+        For Each f In {P("S"), D}
+            OpenFolder(f)
+            W.TC.SelectedIndex = 1
+            Pump(300)
+            Menu("Dir構成isb保存")
+        Next
+        ' What MultiDIR hands back when this folder and S are ticked (its OK button).
+        W.MDIRF = 1
+        W.ListBox1.Items.Clear()
+        W.ListBox2.Items.Clear()
+        W.ListBox5.Items.Clear()
+        W.ListBox1.Items.AddRange({IO.Path.GetFileName(D), "S"})
+        W.ListBox2.Items.AddRange({D, P("S")})
+        W.ListBox5.Items.AddRange({"0001_0000", "0001_0000"})
+        W.TC.SelectedIndex = 0
+        Pump(100)
+        W.TC.SelectedIndex = 1
+        Pump(300)
+        Assert.Equal(1, W.MDIRF)
+        Assert.Equal(2, W.BUFF.Rows.Count)
+        Menu("全選択")
+        CallMember(W, "FILEL_SET")
+        Assert.Equal({D & "\a.jpg", P("S") & "\s.jpg"}.OrderBy(Function(x) x), filesL.OrderBy(Function(x) x))
         NoFaults()
     End Sub
 

@@ -270,7 +270,7 @@ Partial Public Class 窓1
                 ' Column C08 holds the selection order 1..INSEL, so files go onto the clipboard in
                 ' the order they were picked.
                 If BUFF("C08", j).Value = i Then
-                    CL.Add(FileListBox1.Path & "\" & BUFF("C03", j).Value)
+                    CL.Add(ListBox4.Items(BUFF("C17", j).Value) & "\" & BUFF("C03", j).Value)
                     Exit For
                 End If
             Next j

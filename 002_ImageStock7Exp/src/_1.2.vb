@@ -157,7 +157,7 @@ Partial Public Class 窓1
 
         POS = 0
         For LO = 1 To Len(DirListBox1.Path) Step 1
-            If Mid(DirListBox1.Path, LO, 1) = "\" Then
+            If Mid(DirListBox1.Path, LO, 1) = "\" Or Mid(DirListBox1.Path, LO, 1) = "/" Then
                 POS = LO
             End If
         Next

@@ -372,7 +372,7 @@ Partial Public Class 窓1
             For i = 0 To BUFF.Rows.Count - 1
                 If BUFF.Item("C08", i).Value > 0 Then
                     If DIRF(窓NO) < 2 Then
-                        DELS = FileListBox1.Path
+                        DELS = ListBox4.Items(BUFF.Item("C17", i).Value)
                         DELF = BUFF.Item("C03", i).Value
                         ULPTH = DELS & "\" & DELF
                     Else
