@@ -478,4 +478,20 @@ Public Class Pane1Tests
         NoFaults()
     End Sub
 
+    <Fact>
+    Public Sub DragWithShiftWithinThePaneDuplicatesTheImage()
+        ShowImages()
+        ClickImage(2)
+        ' The drag started on b's picture in this pane (PIC_MouseMove sets these).
+        MDRAG = 1
+        DRGNO = 1
+        DropFiles(5, P("b.jpg"))
+        Assert.Equal(4, W.BUFF.Rows.Count)
+        Dim n = W.BUFF.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("C03").Value)).First(Function(x) x.StartsWith("b") AndAlso x <> "b.jpg")
+        Assert.True(IO.File.Exists(P(n)))
+        Assert.True(IO.File.Exists(P("b.jpg")))
+        Assert.True(IO.File.Exists(Row(n).Cells("C12").Value))
+        NoFaults()
+    End Sub
+
 End Class

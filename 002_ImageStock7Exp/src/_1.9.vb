@@ -82,12 +82,19 @@ Partial Public Class 窓1
                     On Error GoTo ERR2
                     FileCopy(FDIR & "\" & FROTNAME, FDIR & "\" & FNAME)    'DIR & FNAME 
                     On Error GoTo ERR3
-                    FileCopy(FDIR & "\ISVCatalog\" & FROIMGPATH0 & ".ctg", FDIR & "\ISVCatalog\" & FNAME0 & ".ctg")
+                    ' A plain folder (no ISVCatalog) keeps its catalog in the work folder.
+                    TOCTG = "\ISVCatalog"
+                    If Dir(FDIR & "\ISVCatalog", FileAttribute.Directory) = "ISVCatalog" Then
+                        FileCopy(FDIR & "\ISVCatalog\" & FROIMGPATH0 & ".ctg", FDIR & "\ISVCatalog\" & FNAME0 & ".ctg")
+                    Else
+                        TOCTG = WORKDIR(窓NO)
+                        FileCopy(TOCTG & "\" & FROIMGPATH0 & ".ctg", TOCTG & "\" & FNAME0 & ".ctg")
+                    End If
                     On Error GoTo ERR1
                     ' Column 2 goes up by 20000 on every copy, so 3 becomes 20003.
                     BKBUFF.Item(2, BKBUFFC).Value = BKBUFF.Item(2, BKBUFFC).Value + 20000 'BKKBN
                     BKBUFF.Item(3, BKBUFFC).Value = FNAME
-                    BKBUFF.Item(12, BKBUFFC).Value = "\ISVCatalog\" & FNAME0 & ".ctg"
+                    BKBUFF.Item(12, BKBUFFC).Value = TOCTG & "\" & FNAME0 & ".ctg"
 
                 End If 'modeCOPY
             Else : 'DIFFERENT DIR
