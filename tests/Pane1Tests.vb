@@ -141,8 +141,9 @@ Public Class Pane1Tests
         IO.Directory.CreateDirectory(P("S"))
         IO.File.Copy(IO.Path.Combine(PRGDIR, "_ISconfig.isb"), P("S", "_ISconfig.isb"))
         OpenFolder(D, "S")
-        ' No 窓2 yet: the Files tab of 窓1 has no business with it.
-        If WOPENF(2) = 0 Then ImageStock7Exp.My.MyProject.Forms.窓2 = Nothing
+        ' No 窓2 (closed, if open): the Files tab of 窓1 has no business with it.
+        If WOPENF(2) = 1 Then ImageStock7Exp.My.MyProject.Forms.窓2.Close()
+        ImageStock7Exp.My.MyProject.Forms.窓2 = Nothing
         W.TC.SelectedIndex = 2
         Pump(200)
         Assert.Equal(P("S"), W.FileListBox1.Path)
@@ -406,13 +407,13 @@ Public Class Pane1Tests
         Dim y = MakeImage(IO.Path.Combine(o, "y.jpg"), 30, 30, Color.Blue)
         Dim t = IO.Path.Combine(o, "n.txt")
         IO.File.WriteAllText(t, "n")
-        DropFiles(1, y)
-        Assert.True(IO.File.Exists(P("y.jpg")))
-        Assert.False(IO.File.Exists(y))
         DropFiles(5, x, t)
         Assert.True(IO.File.Exists(P("x.jpg")))
         Assert.True(IO.File.Exists(x))
         Assert.False(IO.File.Exists(P("n.txt")))
+        DropFiles(1, y)
+        Assert.True(IO.File.Exists(P("y.jpg")))
+        Assert.False(IO.File.Exists(y))
         Assert.Equal(5, W.BUFF.Rows.Count)
         NoFaults()
     End Sub
@@ -491,6 +492,31 @@ Public Class Pane1Tests
         Assert.True(IO.File.Exists(P(n)))
         Assert.True(IO.File.Exists(P("b.jpg")))
         Assert.True(IO.File.Exists(Row(n).Cells("C12").Value))
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub DragFromPane2CopiesIntoThisPlainFolder()
+        ShowImages()
+        Dim o = TempDir()
+        MakeImage(IO.Path.Combine(o, "x.jpg"), 30, 30, Color.Red)
+        CallMember(W, "SBTN2_Click", W.SBTN2, EventArgs.Empty)
+        Pump(200)
+        Dim W2 = ImageStock7Exp.My.MyProject.Forms.窓2
+        W2.TC.SelectedIndex = 0
+        W2.DirListBox1.Path = o
+        Pump(100)
+        W2.TC.SelectedIndex = 1
+        Pump(300)
+        W2.BUFF_INPFSET(0)
+        ' The drag started on x's picture in 窓2.
+        MDRAG = 1
+        DRGNO = 2
+        DropFiles(5, IO.Path.Combine(o, "x.jpg"))
+        W2.Close()
+        Assert.True(IO.File.Exists(P("x.jpg")))
+        Assert.True(IO.File.Exists(IO.Path.Combine(o, "x.jpg")))
+        Assert.True(IO.File.Exists(Row("x.jpg").Cells("C12").Value))
         NoFaults()
     End Sub
 

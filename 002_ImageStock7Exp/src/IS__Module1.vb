@@ -1675,6 +1675,8 @@ err_catch:
         Dim IFNO As Integer
         Dim ITNO As Integer
         Dim FDIRN As String
+        Dim WCTGF As String
+        Dim WCTGT As String
         Dim FOLDF As Integer
         Dim WMDCOPY As Integer
         Dim WCNT As Integer
@@ -1757,16 +1759,25 @@ err_catch:
 
                     ' Both files are copied before either source file is deleted.
                     FileCopy(FDIRN & "\" & W5, FDIR & "\" & FNAME)
-                    FileCopy(FDIRN & "\ISVCatalog\" & LFNAME1 & ".ctg", FDIR & "\ISVCatalog\" & W4 & ".ctg")
+                    ' A plain folder (no ISVCatalog) keeps its catalog in its pane's work folder.
+                    WCTGF = FDIRN & "\ISVCatalog"
+                    If Dir(WCTGF, FileAttribute.Directory) <> "ISVCatalog" Then WCTGF = WORKDIR(2)
+                    WCTGT = "\ISVCatalog"
+                    If Dir(FDIR & WCTGT, FileAttribute.Directory) = "ISVCatalog" Then
+                        FileCopy(WCTGF & "\" & LFNAME1 & ".ctg", FDIR & WCTGT & "\" & W4 & ".ctg")
+                    Else
+                        WCTGT = WORKDIR(1)
+                        FileCopy(WCTGF & "\" & LFNAME1 & ".ctg", WCTGT & "\" & W4 & ".ctg")
+                    End If
                     窓1.BKBUFF(2, 窓1.BKBUFFC).Value = 20000 + 窓1.BKBUFF(2, 窓1.BKBUFFC).Value
                     窓1.BKBUFF(3, 窓1.BKBUFFC).Value = FNAME
-                    窓1.BKBUFF(12, 窓1.BKBUFFC).Value = "\ISVCatalog\" & W4 & ".ctg"
+                    窓1.BKBUFF(12, 窓1.BKBUFFC).Value = WCTGT & "\" & W4 & ".ctg"
                     窓1.BKBUFF(16, 窓1.BKBUFFC).Value = ITNO
                     窓1.BKBUFF(17, 窓1.BKBUFFC).Value = ITNO
 
                     If WMDCOPY = 0 Then
                         Kill(FDIRN & "\" & W5)
-                        Kill(FDIRN & "\ISVCatalog\" & LFNAME1 & ".ctg")
+                        Kill(WCTGF & "\" & LFNAME1 & ".ctg")
                     End If
 
                     For W3 = 0 To 17
@@ -1815,16 +1826,25 @@ err_catch:
                     LFNAME1 = Left(W5, Len(W5) - 4)
 
                     FileCopy(FDIRN & "\" & W5, FDIR & "\" & FNAME)
-                    FileCopy(FDIRN & "\ISVCatalog\" & LFNAME1 & ".ctg", FDIR & "\ISVCatalog\" & W4 & ".ctg")
+                    ' A plain folder (no ISVCatalog) keeps its catalog in its pane's work folder.
+                    WCTGF = FDIRN & "\ISVCatalog"
+                    If Dir(WCTGF, FileAttribute.Directory) <> "ISVCatalog" Then WCTGF = WORKDIR(1)
+                    WCTGT = "\ISVCatalog"
+                    If Dir(FDIR & WCTGT, FileAttribute.Directory) = "ISVCatalog" Then
+                        FileCopy(WCTGF & "\" & LFNAME1 & ".ctg", FDIR & WCTGT & "\" & W4 & ".ctg")
+                    Else
+                        WCTGT = WORKDIR(2)
+                        FileCopy(WCTGF & "\" & LFNAME1 & ".ctg", WCTGT & "\" & W4 & ".ctg")
+                    End If
                     窓2.BKBUFF(2, 窓2.BKBUFFC).Value = 20000 + 窓2.BKBUFF(2, 窓2.BKBUFFC).Value
                     窓2.BKBUFF(3, 窓2.BKBUFFC).Value = FNAME
-                    窓2.BKBUFF(12, 窓2.BKBUFFC).Value = "\ISVCatalog\" & W4 & ".ctg"
+                    窓2.BKBUFF(12, 窓2.BKBUFFC).Value = WCTGT & "\" & W4 & ".ctg"
                     窓2.BKBUFF(16, 窓2.BKBUFFC).Value = ITNO
                     窓2.BKBUFF(17, 窓2.BKBUFFC).Value = ITNO
 
                     If WMDCOPY = 0 Then
                         Kill(FDIRN & "\" & W5)
-                        Kill(FDIRN & "\ISVCatalog\" & LFNAME1 & ".ctg")
+                        Kill(WCTGF & "\" & LFNAME1 & ".ctg")
                     End If
 
                     For W3 = 0 To 17

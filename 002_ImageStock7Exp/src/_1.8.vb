@@ -8,6 +8,7 @@ Partial Public Class 窓1
     Private Sub PBASE_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles PBASE.DragEnter
 
         MDCOPY = 0
+        DRGKEY = 0
 
         ' KeyState bits are 1 for the left button, 4 for Shift and 8 for Ctrl. The tests run in
         ' order and later ones win, so left+Shift gives 2 and left+Shift+Ctrl gives 3.
