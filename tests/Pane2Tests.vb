@@ -53,6 +53,20 @@ Public Class Pane2Tests
         Pump(300)
     End Sub
 
+    ''' <summary>As WhenShown, once ready(f) holds (a dialog whose Load waits on its own timers).</summary>
+    Private Sub WhenReady(Of T As Form)(ByVal ready As Func(Of T, Boolean), ByVal answer As Action(Of T))
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible AndAlso ready(x))
+                                If f IsNot Nothing Then
+                                    tm.Stop()
+                                    tm.Dispose()
+                                    answer(f)
+                                End If
+                            End Sub
+        tm.Start()
+    End Sub
+
     Private Sub Click(ByVal n As Integer)
         CallMember(W, "PICA_Click", W.PICA(n), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
     End Sub
@@ -63,6 +77,92 @@ Public Class Pane2Tests
 
     Private Sub Dump(ByVal t As String)
         Console.WriteLine(t & " C00 " & Col("C00") & " C02 " & Col("C02") & " C08 " & Col("C08") & " INSEL " & W.INSEL & " BLKCNT " & W.BLKCNT & " SAID " & String.Join("|", Said) & " ERRS " & String.Join("|", Errs.Select(Function(x) x.ToString())))
+    End Sub
+
+    ''' <summary>A folder with a.jpg, b.jpg, c.bmp and a subfolder S with a.jpg and z.jpg, both ISB-saved
+    ''' (MultiDIR takes only such folders); 窓2 shows the top folder.</summary>
+    Private Function TwoFolders() As String
+        Dim d = ImageFolder()
+        Dim sd = IO.Path.Combine(d, "S")
+        IO.Directory.CreateDirectory(sd)
+        MakeImage(IO.Path.Combine(sd, "a.jpg"), 30, 30, Color.Blue)
+        MakeImage(IO.Path.Combine(sd, "z.jpg"), 30, 30, Color.Yellow)
+        For Each f In {sd, d}
+            ShowImages(f)
+            CallMember(W, "Dir構成isb保存ToolStripMenuItem_Click", W, EventArgs.Empty)
+        Next
+        Return d
+    End Function
+
+    ''' <summary>フォルダマルチ選択: in MultiDIR the user opens the top folder, selects S, picks
+    ''' フォルダ選択 and then runs more on the form before the dialog closes.</summary>
+    Private Sub MultiDir(ByVal more As Action(Of MultiDIR))
+        ' The dialog is shown again on each call: ready once Load has named this pane's folder.
+        Dim top = "[ " & IO.Path.GetFileName(W.FileListBox1.Path) & "."
+        WhenReady(Of MultiDIR)(Function(f) f.Text.Contains(top) AndAlso f.WSYSF = 1,
+                               Sub(f)
+                                   f.SNODE.Expand()
+                                   f.TreeDIR.SelectedNode = f.SNODE.Nodes.Cast(Of TreeNode).First(Function(n) n.Text.StartsWith("S."))
+                                   CallMember(f, "フォルダ選択ToolStripMenuItem_Click", f, EventArgs.Empty)
+                                   more(f)
+                               End Sub)
+        CallMember(W, "フォルダマルチ選択ToolStripMenuItem_Click", W, EventArgs.Empty)
+        W.TC.SelectedIndex = 0
+        Pump(100)
+        W.TC.SelectedIndex = 1
+        Pump(300)
+    End Sub
+
+    <Fact>
+    Public Sub MultiDirShowsTheChosenSubfolderWithTheTop()
+        TwoFolders()
+        Dim counts As New List(Of Integer)
+        MultiDir(Sub(f)
+                     counts.Add(f.WDIRICOUNT)
+                     ' Deselecting S takes its two images off the count again.
+                     CallMember(f, "フォルダ選択解除ToolStripMenuItem_Click", f, EventArgs.Empty)
+                     counts.Add(f.WDIRICOUNT)
+                     CallMember(f, "フォルダ選択ToolStripMenuItem_Click", f, EventArgs.Empty)
+                     f.Button1.PerformClick()
+                 End Sub)
+        Assert.Equal({5, 3}, counts)
+        Assert.Equal(1, W.MDIRF)
+        Assert.Equal("a.jpg,b.jpg,c.bmp,a.jpg,z.jpg", Col("C03"))
+        Assert.Equal("0,0,0,1,1", Col("C17"))
+        Assert.True(W.PICB(5).Visible)
+        Assert.Contains("IMG[5件]", W.STDSP1.Text)
+        Assert.Empty(Said)
+        Assert.Empty(Errs)
+    End Sub
+
+    <Fact>
+    Public Sub MultiDirCancelLeavesPaneSingle()
+        TwoFolders()
+        MultiDir(Sub(f) f.Button2.PerformClick())
+        Assert.Equal(0, W.MDIRF)
+        Assert.Equal("a.jpg,b.jpg,c.bmp", Col("C03"))
+    End Sub
+
+    <Fact>
+    Public Sub TrayMarksOnlyTheImageOfTheSameFolder()
+        TwoFolders()
+        MultiDir(Sub(f) f.Button1.PerformClick())
+        CallMember(W, "SBTN5_Click", W.SBTN5, EventArgs.Empty)
+        Pump(200)
+        Dim tray = ImageStock7Exp.My.MyProject.Forms.仮置きトレイ
+        Try
+            ' Both a.jpg: the top folder's (row 0) and S's (row 3).
+            Click(1)
+            Click(4)
+            CallMember(W, "選択画像仮置き追加ToolStripMenuItem_Click", W, EventArgs.Empty)
+            Assert.Equal(2, tray.DGV2.Rows.Count)
+            Click(1)
+            Assert.Equal("1,0", String.Join(",", tray.DGV2.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(3).Value))))
+        Finally
+            tray.Close()
+            Pump(100)
+        End Try
+        Assert.Equal(0, WOPENF(6))
     End Sub
 
     <Fact>

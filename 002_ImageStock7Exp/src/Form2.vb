@@ -199,15 +199,15 @@ Partial Public Class 窓2
             Select Case 窓NO
                 Case 1
                     For B = 0 To 仮置きトレイ.DGV1.Rows.Count - 1
-                        ' Rows are matched on BUFF column 3 against tray column 0, and the order
-                        ' number goes into tray column 3; 窓NO picks DGV1 or DGV2.
-                        If BUFF(3, X).Value = 仮置きトレイ.DGV1(0, B).Value Then
+                        ' Rows are matched on BUFF columns 3 and 17 against tray columns 0 and 4,
+                        ' and the order number goes into tray column 3; 窓NO picks DGV1 or DGV2.
+                        If BUFF(3, X).Value = 仮置きトレイ.DGV1(0, B).Value And BUFF(17, X).Value = 仮置きトレイ.DGV1(4, B).Value Then
                             仮置きトレイ.DGV1(3, B).Value = BUFF(8, X).Value
                         End If
                     Next
                 Case 2
                     For B = 0 To 仮置きトレイ.DGV2.Rows.Count - 1
-                        If BUFF(3, X).Value = 仮置きトレイ.DGV2(0, B).Value Then
+                        If BUFF(3, X).Value = 仮置きトレイ.DGV2(0, B).Value And BUFF(17, X).Value = 仮置きトレイ.DGV2(4, B).Value Then
                             仮置きトレイ.DGV2(3, B).Value = BUFF(8, X).Value
                         End If
                     Next

@@ -83,7 +83,8 @@ Public Class MultiDIR
         Dim CNT As Integer = 0
         Dim WNODE As TreeNode
         '--------------------------------------------------
-        WDIR = 窓TreeDIR(窓NO)   '指定ディレクトリ
+        ' A platform path "/a/b" is walked as "\a\b": the root node "/" stands for "" (FullPathEXG).
+        WDIR = Replace(窓TreeDIR(窓NO), "/", "\")   '指定ディレクトリ
         ' The trailing "\" is dropped, so "D:\Stock\A\" is walked as "D:", "Stock", then the last
         ' segment "A". A bare drive root like "D:\" leaves no "\", so nothing is matched.
         If Microsoft.VisualBasic.Right(WDIR, 1) = "\" Then WDIR = Microsoft.VisualBasic.Left(WDIR, Len(WDIR) - 1)
@@ -220,6 +221,8 @@ Public Class MultiDIR
             End If
         End If
         '----------------------
+        ' The platform root "/" gives "", so its folders are "\a\b" ("//a" would be taken as a share).
+        If Microsoft.VisualBasic.Left(WSTR2, 1) = "/" Then WSTR2 = Mid(WSTR2, 2)
         STRF = WSTR2
         Return STRF
     End Function
@@ -617,7 +620,7 @@ Public Class MultiDIR
                 ListBox1.Items.RemoveAt(WC)
                 ListBox2.Items.RemoveAt(WC)
                 ListBox3.Items.RemoveAt(WC)
-                WDIRICOUNT = WDIRICOUNT - 1
+                WDIRICOUNT = WDIRICOUNT - Val(Microsoft.VisualBasic.Left(WDIRSTR1, 4))
                 ' Val of the last four characters is the list count stored when the folder was
                 ' added, e.g. "0012_0003" gives 3.
                 WDIRLCOUNT = WDIRLCOUNT - Val(Microsoft.VisualBasic.Right(WDIRSTR1, 4))
