@@ -520,4 +520,75 @@ Public Class Pane1Tests
         NoFaults()
     End Sub
 
+    <Fact>
+    Public Sub BackReturnsToTheFolderShownBefore()
+        IO.Directory.CreateDirectory(P("A"))
+        MakeImage(P("A", "a.jpg"), 20, 20, Color.Red)
+        MakeImage(P("d.jpg"), 20, 20, Color.Red)
+        For Each f In {D, P("A")}
+            OpenFolder(f)
+            W.TC.SelectedIndex = 1
+            Pump(300)
+        Next
+        Menu("戻り")
+        Pump(300)
+        Assert.Equal(D, W.DirListBox1.Path)
+        Assert.Equal("d.jpg:0", Rows())
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub ReselectRenumbersTheSelectionInRowOrder()
+        ShowImages()
+        ClickImage(3)
+        ClickImage(1)
+        Assert.Equal("a.jpg:2 b.jpg:0 c.bmp:1", Rows())
+        Menu("再選択")
+        Assert.Equal("a.jpg:1 b.jpg:0 c.bmp:2", Rows())
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub ForcedPatternRebuildRemakesTheCatalogs()
+        ShowImages()
+        Menu("Dir構成isb保存")
+        IO.File.Delete(P("ISVCatalog", "a.ctg"))
+        Menu("強制PAT作成読込")
+        Assert.True(IO.File.Exists(P("ISVCatalog", "a.ctg")))
+        Assert.Equal(3, W.BUFF.Rows.Count)
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub ScrollButtonsPageThroughTheThumbnails()
+        For i = 1 To 150
+            MakeImage(P(Format(i, "000") & ".jpg"), 8, 8, Color.Red)
+        Next
+        OpenFolder(D)
+        W.TC.SelectedIndex = 1
+        Pump(300)
+        Assert.Equal("001.jpg", W.TXNA(1).Text)
+        CallMember(W, "VSBSW2_Click", W.VSBSW2, EventArgs.Empty)
+        Pump(100)
+        Assert.True(W.VSB.Value > 1)
+        Assert.NotEqual("001.jpg", W.TXNA(1).Text)
+        CallMember(W, "VSBSW1_Click", W.VSBSW1, EventArgs.Empty)
+        Pump(100)
+        Assert.Equal("001.jpg", W.TXNA(1).Text)
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub FilesTabColumnSortReordersTheThumbnails()
+        ShowImages()
+        W.TC.SelectedIndex = 2
+        Pump(100)
+        ' As a click on the header of C03 (name), twice: descending.
+        W.BUFF.Sort(W.BUFF.Columns("C03"), System.ComponentModel.ListSortDirection.Descending)
+        Pump(100)
+        Assert.Equal("c.bmp", W.TXNA(1).Text)
+        Assert.Equal(3, W.並FLG)
+        NoFaults()
+    End Sub
+
 End Class
