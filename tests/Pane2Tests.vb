@@ -165,6 +165,55 @@ Public Class Pane2Tests
         Assert.Equal(0, WOPENF(6))
     End Sub
 
+    Private Sub FormatPick(ByVal row As Integer)
+        WhenShown(Of Format入替)(Sub(f)
+                                   CallMember(f, "DGV_CellClick", f.DGV, New DataGridViewCellEventArgs(1, row))
+                                   f.Button1.PerformClick()
+                               End Sub)
+        CallMember(W, "Format切替ToolStripMenuItem_Click", W, EventArgs.Empty)
+        Pump(100)
+    End Sub
+
+    <Fact>
+    Public Sub FormatSwitchListsPreviewsAndAppliesLayout()
+        ShowImages(ImageFolder())
+        Dim rows = 0, names = "", preview = False
+        WhenShown(Of Format入替)(Sub(f)
+                                   rows = f.DGV.RowCount
+                                   names = f.DGV(1, 0).Value & "," & f.DGV(1, 2).Value
+                                   CallMember(f, "DGV_CellClick", f.DGV, New DataGridViewCellEventArgs(1, 2))
+                                   preview = f.PNL.Visible And f.PIC1.Visible
+                                   f.Button1.PerformClick()
+                               End Sub)
+        CallMember(W, "Format切替ToolStripMenuItem_Click", W, EventArgs.Empty)
+        Try
+            Assert.Equal(201, rows)
+            Assert.Equal("現行ISB,□96", names)
+            Assert.True(preview)
+            Assert.Equal(2, WISENO(2))
+            ' □96: picture slot 96 wide, base 108 by 128.
+            Assert.Equal(96, WDBPDT(2, 1, 5))
+            Assert.True(W.PIC(1).Visible)
+        Finally
+            FormatPick(1)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FormatSwitchToCurrentKeepsTheLayout()
+        ShowImages(ImageFolder())
+        FormatPick(3)
+        Try
+            Dim before = W.PICB(1).Width
+            FormatPick(0)
+            Assert.Equal(before, W.PICB(1).Width)
+            Assert.Equal(128, WDBPDT(2, 1, 5))
+            Assert.Empty(Errs)
+        Finally
+            FormatPick(1)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Pane1WindowButtonOpensPane2ShowingThumbnails()
         Assert.True(W.Visible)

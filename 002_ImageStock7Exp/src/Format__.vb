@@ -226,8 +226,9 @@ Public Class Format入替
         Me.Close()
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' Only the confirm button writes FMODE. Cancel and closing the window leave it unchanged.
-        FMODE = FSEL
+        ' Only the confirm button writes FMODE. Cancel and closing the window leave it unchanged, and
+        ' so does row 0 (現行ISB): the layout in use (WDBPDT, its preview) stays.
+        If FSEL > 0 Then FMODE = FSEL
         Format入替OPENF = 0
         Me.Close()
     End Sub

@@ -328,7 +328,7 @@ ERR3:
                 ' on, and a grid row is added only when the grid runs out.
                 If J3 + J2 > BUFF.Rows.Count - 1 Then
                     BUFF.Rows.Add()
-                    BUFF.Rows(J2 + J4).HeaderCell.Value = (J2 + J4).ToString 'ヘッダーへの行番号の表示
+                    BUFF.Rows(J2 + J3).HeaderCell.Value = (J2 + J3).ToString 'ヘッダーへの行番号の表示
                 End If
 
 
