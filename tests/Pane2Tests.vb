@@ -215,6 +215,37 @@ Public Class Pane2Tests
     End Sub
 
     <Fact>
+    Public Sub InfoWindowShowsTheClickedImageZoomsAndCloses()
+        ShowImages(ImageFolder())
+        CallMember(W, "SBTN3_Click", W.SBTN3, EventArgs.Empty)
+        Pump(200)
+        Dim f = ImageStock7Exp.My.MyProject.Forms.情報表示
+        Try
+            Assert.Equal(1, WOPENF(3))
+            Click(2)
+            Assert.Equal("b.jpg", f.TX2.Text)
+            Assert.Equal(" 200× 500", f.TX3.Text)
+            Assert.Equal(New IO.FileInfo(IO.Path.Combine(W.FileListBox1.Path, "b.jpg")).Length & " B", f.TX4.Text)
+            ' The whole portrait picture, drawn in its proportions: 2 wide to 5 high.
+            Dim p3 = CInt(FieldOf(f, "P3")), p4 = CInt(FieldOf(f, "P4"))
+            Assert.Equal(p4 * 2 \ 5, p3, 1.0)
+            Assert.Equal(500, CInt(FieldOf(f, "PP4")))
+            CallMember(f, "PIC1_MouseWheel", f.PIC1, New MouseEventArgs(MouseButtons.None, 0, 0, 0, -120))
+            Assert.Equal(104, CInt(FieldOf(f, "ZOOM")))
+            Assert.True(CInt(FieldOf(f, "PP4")) < 500)
+            ' A wide window lays the picture beside the data.
+            f.Size = New Size(700, 300)
+            Assert.Equal(Orientation.Vertical, f.SC.Orientation)
+            Assert.Equal(100, CInt(FieldOf(f, "ZOOM")))
+        Finally
+            f.Close()
+            Pump(100)
+        End Try
+        Assert.Equal(0, WOPENF(3))
+        Assert.Empty(Said)
+    End Sub
+
+    <Fact>
     Public Sub Pane1WindowButtonOpensPane2ShowingThumbnails()
         Assert.True(W.Visible)
         Assert.Equal(1, WOPENF(2))

@@ -228,6 +228,7 @@ Public Class 情報表示
             On Error GoTo ERR1
             Dim FS As New System.IO.FileStream(BUFL, IO.FileMode.Open, IO.FileAccess.Read)
             PIC0.Image = System.Drawing.Image.FromStream(FS)
+            PIC0.Size = PIC0.Image.Size ' IMGDSP takes the image size from PIC0 (Mono sizes AutoSize late)
             Select Case WNO
                 Case 1
                     TX1.Text = 窓1.BUFF("C01", WBUFFNO).Value
