@@ -245,6 +245,73 @@ Public Class Pane2Tests
         Assert.Empty(Said)
     End Sub
 
+    Private Function OpenTray() As 仮置きトレイ
+        CallMember(W, "SBTN5_Click", W.SBTN5, EventArgs.Empty)
+        Pump(200)
+        Return ImageStock7Exp.My.MyProject.Forms.仮置きトレイ
+    End Function
+
+    <Fact>
+    Public Sub TrayCollectsFromBothPanesAndRemovesRowsByPane()
+        Dim d = ImageFolder()
+        W1.TC.SelectedIndex = 0
+        W1.DirListBox1.Path = d
+        Pump(100)
+        W1.TC.SelectedIndex = 1
+        Pump(300)
+        ShowImages(d)
+        Dim tray = OpenTray()
+        Try
+            CallMember(W1, "PICA_Click", W1.PICA(1), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+            CallMember(W1, "選択画像仮置き追加ToolStripMenuItem_Click", W1, EventArgs.Empty)
+            Click(2)
+            Click(3)
+            CallMember(W, "選択画像仮置き追加ToolStripMenuItem_Click", W, EventArgs.Empty)
+            Assert.Equal(1, tray.DGV1.Rows.Count)
+            Assert.Equal("b.jpg,c.bmp", String.Join(",", tray.DGV2.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
+            ' The selection went to the tray.
+            Assert.Equal("0,0,0", Col("C08"))
+            ' Thumbnails in their shapes: b.jpg stands, c.bmp lies.
+            Assert.True(tray.PIC(0, 2).Visible And tray.PIC(0, 2).Width < tray.PIC(0, 2).Height)
+            Assert.True(tray.PIC(1, 2).Width > tray.PIC(1, 2).Height)
+            CallMember(tray, "ToolStripMenuItem4_Click", tray, EventArgs.Empty)
+            Assert.Equal(128, tray.PIC(0, 2).Height)
+            CallMember(tray, "窓1画削除ToolStripMenuItem_Click", tray, EventArgs.Empty)
+            Assert.Equal(0, tray.DGV1.Rows.Count)
+            Assert.Equal(2, tray.DGV2.Rows.Count)
+            CallMember(tray, "全画削除ToolStripMenuItem_Click", tray, EventArgs.Empty)
+            Assert.Equal(0, tray.DGV2.Rows.Count)
+            Assert.False(tray.PIC(0, 2).Visible)
+            ' Rows only: the files stay.
+            Assert.Equal(3, IO.Directory.GetFiles(d).Length)
+            Assert.Empty(Said)
+        Finally
+            tray.Close()
+            Pump(100)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TrayClickSelectsInPaneAndSelectedRowsGo()
+        ShowImages(ImageFolder())
+        Dim tray = OpenTray()
+        Try
+            Click(1)
+            Click(2)
+            CallMember(W, "選択画像仮置き追加ToolStripMenuItem_Click", W, EventArgs.Empty)
+            CallMember(tray, "PIC_Click", tray.PIC(0, 2), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+            Assert.Equal("1,0,0", Col("C08"))
+            Assert.Equal(Color.Pink, tray.PICB(0, 2).BackColor)
+            CallMember(tray, "選択画削除ToolStripMenuItem_Click", tray, EventArgs.Empty)
+            Assert.Equal("b.jpg", String.Join(",", tray.DGV2.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
+            Assert.Equal("0,0,0", Col("C08"))
+            Assert.Empty(Said)
+        Finally
+            tray.Close()
+            Pump(100)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Pane1WindowButtonOpensPane2ShowingThumbnails()
         Assert.True(W.Visible)

@@ -859,6 +859,7 @@ Public Class 仮置きトレイ
                                 End If
                                 Dim PICPOPEN1 = New FileStream(PICZW, FileMode.Open, FileAccess.Read)
                                 PICIN.Image = Image.FromStream(PICPOPEN1)
+                                PICIN.Size = PICIN.Image.Size ' the fit below reads it (Mono sizes AutoSize late)
                                 PICPOPEN1.Close()
                                 PICPOPEN1.Dispose()
 
@@ -999,6 +1000,7 @@ D2:
                                 End If
                                 Dim PICPOPEN1 = New FileStream(PICZW, FileMode.Open, FileAccess.Read)
                                 PICIN.Image = Image.FromStream(PICPOPEN1)
+                                PICIN.Size = PICIN.Image.Size ' the fit below reads it (Mono sizes AutoSize late)
                                 PICPOPEN1.Close()
                                 PICPOPEN1.Dispose()
 
