@@ -312,6 +312,81 @@ Public Class Pane2Tests
         End Try
     End Sub
 
+    ''' <summary>設定 is behind the edition gate (MAIN's Button1 is off): it is shown and its handlers
+    ''' called directly. Its folder choice moves the program's folders, so they are put back.</summary>
+    Private Sub WithSettings(ByVal job As Action(Of 設定))
+        Dim keep = {SYSDIR, PRGDIR, DBDIR, IMGDIR, LISTDIR, STKDIR}
+        Dim keepChk = DBCHKF
+        Dim f = ImageStock7Exp.My.MyProject.Forms.設定
+        Try
+            f.Show()
+            Pump(100)
+            job(f)
+        Finally
+            f.Close()
+            Pump(200)
+            SYSDIR = keep(0) : PRGDIR = keep(1) : DBDIR = keep(2) : IMGDIR = keep(3) : LISTDIR = keep(4) : STKDIR = keep(5)
+            DBCHKF = keepChk
+        End Try
+        Assert.Equal(0, PRGMODE)
+    End Sub
+
+    ''' <summary>A database folder as 新規DB作成 lays it out: System, Data\Image, Data\List, Data\Stock.</summary>
+    Private Function DbFolder() As String
+        Dim t = TempDir()
+        For Each s In {"System", "Data/Image", "Data/List", "Data/Stock"}
+            IO.Directory.CreateDirectory(IO.Path.Combine(t, s))
+        Next
+        Return t
+    End Function
+
+    <Fact>
+    Public Sub SettingsDirChoosesTheDbFolderAndColoursItsCheck()
+        Dim t = DbFolder()
+        WithSettings(Sub(f)
+                         WhenShown(Of DIR指定)(Sub(dlg)
+                                                 dlg.DirListBox1.Path = t
+                                                 dlg.Button1.PerformClick()
+                                             End Sub)
+                         CallMember(f, "BTN1_Click", f.BTN1, EventArgs.Empty)
+                         Assert.Equal(t, f.TEXT1.Text)
+                         Assert.Equal(t & "\Data\List", f.TEXT5.Text)
+                         For Each tx In {f.TEXT2, f.TEXT3, f.TEXT4, f.TEXT5, f.TEXT6}
+                             Assert.Equal(Color.DarkSeaGreen, tx.BackColor)
+                         Next
+                         ' DB構成CHK実行 sees a folder gone.
+                         IO.Directory.Delete(IO.Path.Combine(t, "Data", "List"))
+                         CallMember(f, "DB構成CHK実行ToolStripMenuItem_Click", f, EventArgs.Empty)
+                         Assert.Equal(Color.Pink, f.TEXT5.BackColor)
+                         Assert.Equal(Color.DarkSeaGreen, f.TEXT4.BackColor)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SettingsNewDbAsksANameAndMakesTheFolders()
+        Dim t = TempDir()
+        Dim names As New List(Of String)
+        WithSettings(Sub(f)
+                         WhenShown(Of DIR指定)(Sub(dlg)
+                                                 dlg.DirListBox1.Path = t
+                                                 dlg.Button1.PerformClick()
+                                             End Sub)
+                         WhenShown(Of 名前入力)(Sub(dlg)
+                                                 names.Add(dlg.Text)
+                                                 dlg.TextBox1.Text = "DB1"
+                                                 dlg.Button1.PerformClick()
+                                             End Sub)
+                         ' The copy of the program files stops at ImageStock.exe, a file this build does not have.
+                         Assert.Throws(Of IO.FileNotFoundException)(Sub() CallMember(f, "新規DB作成ToolStripMenuItem_Click", f, EventArgs.Empty))
+                     End Sub)
+        Assert.Equal({"新規DB名(作成)入力"}, names)
+        Assert.Equal({"新規DBフォルダ[" & t & "\DB1]を作成します。"}, Said)
+        For Each d In {"System", "Data/Image", "Data/List", "Data/Stock/0000000"}
+            Assert.True(IO.Directory.Exists(IO.Path.Combine(t, "DB1", d)), d)
+        Next
+        Assert.True(IO.File.Exists(IO.Path.Combine(t, "DB1", "System", "_ISconfig.isb")))
+    End Sub
+
     <Fact>
     Public Sub Pane1WindowButtonOpensPane2ShowingThumbnails()
         Assert.True(W.Visible)
