@@ -575,6 +575,10 @@ Public Class Pane1Tests
         CallMember(W, "VSBSW1_Click", W.VSBSW1, EventArgs.Empty)
         Pump(100)
         Assert.Equal("001.jpg", W.TXNA(1).Text)
+        ' The wheel turned towards the user.
+        CallMember(W, "PBASE_MouseWheel", W.PBASE, New MouseEventArgs(MouseButtons.None, 0, 0, 0, -120))
+        Pump(100)
+        Assert.NotEqual("001.jpg", W.TXNA(1).Text)
         NoFaults()
     End Sub
 
@@ -588,6 +592,82 @@ Public Class Pane1Tests
         Pump(100)
         Assert.Equal("c.bmp", W.TXNA(1).Text)
         Assert.Equal(3, W.並FLG)
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub WiderWindowTakesMorePanelsARow()
+        For i = 1 To 40
+            MakeImage(P(Format(i, "000") & ".jpg"), 8, 8, Color.Red)
+        Next
+        OpenFolder(D)
+        W.TC.SelectedIndex = 1
+        Pump(300)
+        Dim perRow = Function() Enumerable.Range(1, 40).Count(Function(k) W.PICB(k).Visible AndAlso W.PICB(k).Top = W.PICB(1).Top)
+        Dim before = perRow()
+        Dim w0 = W.Width
+        W.Width = w0 + 3 * W.PICB(1).Width
+        CallMember(W, "窓1_ResizeEnd", W, EventArgs.Empty)
+        Pump(100)
+        Dim after = perRow()
+        W.Width = w0
+        CallMember(W, "窓1_ResizeEnd", W, EventArgs.Empty)
+        Assert.Equal(before + 3, after)
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub BlockOutKeepsBlocksTogetherWhenSorting()
+        ShowImages()
+        If W.BLKINF = 0 Then CallMember(W, "BLKIN_Click", W, EventArgs.Empty)
+        ClickImage(1)
+        ClickImage(3)
+        Menu("BLK登録")
+        Menu("選択解除")
+        Dim order = Function() String.Join(" ", W.BUFF.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("C03").Value))
+        If W.BLKOUTF = 0 Then CallMember(W, "BLKOUT_Click", W, EventArgs.Empty)
+        W.SORTBOX.SelectedIndex = 7
+        Pump(100)
+        CallMember(W, "BLKOUT_Click", W, EventArgs.Empty)
+        Assert.Equal(0, W.BLKOUTF)
+        ' Ysize: c (20) then b (50); a (30) stays with c in its block.
+        Assert.Equal("c.bmp a.jpg b.jpg", order())
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub ChangedBlocksAreSavedOnLeavingTheFolder()
+        ShowImages()
+        Menu("Dir構成isb保存")
+        If W.BLKINF = 0 Then CallMember(W, "BLKIN_Click", W, EventArgs.Empty)
+        ClickImage(1)
+        ClickImage(3)
+        Menu("BLK登録")
+        IO.Directory.CreateDirectory(P("S"))
+        OpenFolder(P("S"))
+        OpenFolder(D)
+        W.TC.SelectedIndex = 1
+        Pump(300)
+        Assert.Equal(Row("a.jpg").Cells("C02").Value, Row("c.bmp").Cells("C02").Value)
+        Assert.NotEqual(Row("a.jpg").Cells("C02").Value, Row("b.jpg").Cells("C02").Value)
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub LinkedPanesFollowTheFolder()
+        IO.Directory.CreateDirectory(P("A"))
+        OpenFolder(D)
+        CallMember(W, "SBTN2_Click", W.SBTN2, EventArgs.Empty)
+        Pump(200)
+        Dim W2 = ImageStock7Exp.My.MyProject.Forms.窓2
+        CallMember(W, "連動SW_Click", W.連動SW, EventArgs.Empty)
+        Assert.Equal(Color.LightGreen, W.連動SW.BackColor)
+        W.DirListBox1.Path = P("A")
+        Pump(200)
+        Dim followed = W2.DirListBox1.Path
+        CallMember(W, "連動SW_Click", W.連動SW, EventArgs.Empty)
+        W2.Close()
+        Assert.Equal(P("A"), followed)
         NoFaults()
     End Sub
 
