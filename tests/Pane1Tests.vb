@@ -671,4 +671,35 @@ Public Class Pane1Tests
         NoFaults()
     End Sub
 
+    <Fact>
+    Public Sub DoubleClickOnAFolderImageOpensTheFolder()
+        IO.Directory.CreateDirectory(P("S"))
+        MakeImage(P("S", "s.jpg"), 20, 20, Color.Blue)
+        MakeImage(P("[LNKIMAGE]S.jpg"), 20, 20, Color.Gray)
+        MakeImage(P("a.jpg"), 20, 20, Color.Red)
+        OpenFolder(D)
+        W.TC.SelectedIndex = 1
+        Pump(300)
+        Dim k = Enumerable.Range(1, 2).First(Function(i) W.TXNA(i).Text = "[LNKIMAGE]S.jpg")
+        CallMember(W, "PIC_DoubleClick", W.PIC(k), New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+        Pump(300)
+        Assert.Equal(P("S"), W.DirListBox1.Path)
+        Assert.Equal("s.jpg:0", Rows())
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub EditMenuPopsThePictureMenuOnTheImagesTab()
+        ShowImages()
+        Menu("編集")
+        Assert.True(W.MenuPIC.Visible)
+        W.MenuPIC.Close()
+        W.TC.SelectedIndex = 0
+        Pump(100)
+        Menu("編集")
+        Assert.False(W.画像ToolStripMenuItem.Enabled)
+        Assert.True(W.フォルダToolStripMenuItem.Enabled)
+        NoFaults()
+    End Sub
+
 End Class
