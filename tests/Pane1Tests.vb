@@ -744,4 +744,34 @@ Public Class Pane1Tests
         NoFaults()
     End Sub
 
+    <Fact>
+    Public Sub DragOntoAPictureMovesTheSelectionThere()
+        ShowImages()
+        ClickImage(3)
+        ' The drag started on c's picture in this pane; it ends on a's.
+        MDRAG = 1
+        DRGNO = 1
+        Dim data As New DataObject(DataFormats.FileDrop, {P("c.bmp")})
+        CallMember(W, "PIC_DragEnter", W.PIC(1), New DragEventArgs(data, 1, 0, 0, DragDropEffects.All, DragDropEffects.None))
+        CallMember(W, "PIC_DragDrop", W.PIC(1), New DragEventArgs(data, 1, 0, 0, DragDropEffects.All, DragDropEffects.Move))
+        Pump(100)
+        Assert.Equal("c.bmp:0 a.jpg:0 b.jpg:0", Rows())
+        Assert.True(IO.File.Exists(P("c.bmp")))
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub FolderMenuPastesCopiedFilesIntoTheHighlightedFolder()
+        IO.Directory.CreateDirectory(P("A"))
+        MakeImage(P("a.jpg"), 20, 20, Color.Red)
+        OpenFolder(D)
+        SelectFiles("a.jpg")
+        Menu("ファイルコピー")
+        W.DirListBox1.SelectedIndex = W.DirListBox1.Items.IndexOf("A")
+        Pump(100)
+        CallMember(W, "ファイル貼付ToolStripMenuItem1_Click", W, EventArgs.Empty)
+        Assert.True(IO.File.Exists(P("A", "a.jpg")))
+        NoFaults()
+    End Sub
+
 End Class
