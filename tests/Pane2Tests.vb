@@ -387,6 +387,98 @@ Public Class Pane2Tests
         Assert.True(IO.File.Exists(IO.Path.Combine(t, "DB1", "System", "_ISconfig.isb")))
     End Sub
 
+    Private Sub DropFiles(ByVal keyState As Integer, ByVal ParamArray files() As String)
+        Dim data As New DataObject(DataFormats.FileDrop, files)
+        CallMember(W, "PBASE_DragEnter", W.PBASE, New DragEventArgs(data, keyState, 0, 0, DragDropEffects.All, DragDropEffects.None))
+        CallMember(W, "PBASE_DragDrop", W.PBASE, New DragEventArgs(data, keyState, 0, 0, DragDropEffects.All, DragDropEffects.Copy))
+        Pump(100)
+    End Sub
+
+    Private Function Row(ByVal name As String) As DataGridViewRow
+        Return W.BUFF.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("C03").Value = name)
+    End Function
+
+    <Fact>
+    Public Sub DeleteSelectedImageRemovesFileAndRow()
+        Dim d = ImageFolder()
+        ShowImages(d)
+        Click(1)
+        CallMember(W, "選択画像削除ToolStripMenuItem_Click", W, EventArgs.Empty)
+        Assert.Equal({"[1 件]画像を削除します。"}, Said)
+        Assert.False(IO.File.Exists(IO.Path.Combine(d, "a.jpg")))
+        Assert.Equal("b.jpg,c.bmp", Col("C03"))
+        Assert.Equal("b.jpg", W.TXNA(1).Text)
+    End Sub
+
+    <Fact>
+    Public Sub DropFromOutsideCopiesWithShiftMovesWithoutAndTakesOnlyImages()
+        Dim d = ImageFolder()
+        ShowImages(d)
+        Dim o = TempDir()
+        Dim x = MakeImage(IO.Path.Combine(o, "x.jpg"), 30, 30, Color.Red)
+        Dim y = MakeImage(IO.Path.Combine(o, "y.jpg"), 30, 30, Color.Blue)
+        Dim t = IO.Path.Combine(o, "n.txt")
+        IO.File.WriteAllText(t, "n")
+        DropFiles(5, x, t)
+        DropFiles(1, y)
+        Assert.True(IO.File.Exists(IO.Path.Combine(d, "x.jpg")) And IO.File.Exists(x))
+        Assert.True(IO.File.Exists(IO.Path.Combine(d, "y.jpg")) And Not IO.File.Exists(y))
+        Assert.False(IO.File.Exists(IO.Path.Combine(d, "n.txt")))
+        Assert.Equal(5, W.BUFF.Rows.Count)
+        ' Only a text file: nothing happens.
+        DropFiles(1, t)
+        Assert.Equal(5, W.BUFF.Rows.Count)
+        Assert.True(IO.File.Exists(t))
+        Assert.Empty(Said)
+        Assert.Empty(Errs)
+    End Sub
+
+    <Fact>
+    Public Sub ShiftDragWithinPane2DuplicatesTheImage()
+        Dim d = ImageFolder()
+        ShowImages(d)
+        Click(2)
+        ' The drag started on b's picture in this pane (PIC_MouseMove sets these).
+        MDRAG = 1
+        DRGNO = 2
+        DropFiles(5, IO.Path.Combine(d, "b.jpg"))
+        Assert.Equal(4, W.BUFF.Rows.Count)
+        Dim n = W.BUFF.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("C03").Value)).First(Function(x) x.StartsWith("b") AndAlso x <> "b.jpg")
+        Assert.True(IO.File.Exists(IO.Path.Combine(d, n)))
+        Assert.True(IO.File.Exists(Row(n).Cells("C12").Value))
+        Assert.Empty(Said)
+    End Sub
+
+    <Fact>
+    Public Sub DragFromPane1CopiesIntoPane2()
+        Dim d = ImageFolder()
+        ShowImages(d)
+        Dim o = TempDir()
+        MakeImage(IO.Path.Combine(o, "x.jpg"), 30, 30, Color.Red)
+        W1.TC.SelectedIndex = 0
+        W1.DirListBox1.Path = o
+        Pump(100)
+        W1.TC.SelectedIndex = 1
+        Pump(300)
+        W1.BUFF_INPFSET(0)
+        ' The drag started on x's picture in 窓1.
+        MDRAG = 1
+        DRGNO = 1
+        DropFiles(5, IO.Path.Combine(o, "x.jpg"))
+        Assert.True(IO.File.Exists(IO.Path.Combine(d, "x.jpg")))
+        Assert.True(IO.File.Exists(IO.Path.Combine(o, "x.jpg")))
+        Assert.True(IO.File.Exists(Row("x.jpg").Cells("C12").Value))
+        Assert.Empty(Said)
+        Assert.Empty(Errs)
+    End Sub
+
+    <Fact>
+    Public Sub ImageEditWithNothingSelectedDoesNothing()
+        ShowImages(ImageFolder())
+        CallMember(W, "画像編集ToolStripMenuItem_Click", W, EventArgs.Empty)
+        Assert.False(Application.OpenForms.OfType(Of IMAGEEDIT).Any(Function(f) f.Visible))
+    End Sub
+
     <Fact>
     Public Sub Pane1WindowButtonOpensPane2ShowingThumbnails()
         Assert.True(W.Visible)

@@ -17,8 +17,10 @@ Partial Public Class 窓2
             End If
         Next
 
-        FileListBox2.Path = CStr(ListBox4.Items(CInt(MAIN.EDITBUFF.Item(17, 0).Value)))
-        EDITDIR = FileListBox2.Path
+        If B > 0 Then
+            FileListBox2.Path = CStr(ListBox4.Items(CInt(MAIN.EDITBUFF.Item(17, 0).Value)))
+            EDITDIR = FileListBox2.Path
+        End If
 
         ' The editor is shown the first time, and an already open editor is refreshed with DSP.
         If WOPENF(7) = 0 Then

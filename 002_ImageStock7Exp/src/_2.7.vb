@@ -4,9 +4,9 @@ Partial Public Class 窓2
 
     '--------------------------------------------------------------------------------
 	Private Sub PBASE_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles PBASE.DragEnter
-        ' DRGKEY is only assigned here, never cleared, so it keeps its last value when none of the
-        ' masks below match.
+        ' DRGKEY starts from 0, so a past Shift drop does not turn this one into a copy.
         MDCOPY = 0
+        DRGKEY = 0
         ' KeyState bits: 1 left button, 4 Shift, 8 Ctrl. The tests run in this order so that
         ' Shift+Ctrl (13) overrides Shift alone (5), which overrides Ctrl alone (8).
         If (e.KeyState And 8) = 8 Then
@@ -150,7 +150,7 @@ Partial Public Class 窓2
         End If
         '.....................................
         Call BK14退避()
-        If MDRAG = 0 And DIRF(窓NO) < 2 And DRGNO = 0 Then
+        If MDRAG = 0 And DIRF(窓NO) < 2 And DRGNO = 0 And c > 0 Then
             Call DROPEX1(PTYP, RFILE)
         End If
         ' Together with the next test, MDRAG 1 into DIRF 0 or 1 always runs DROPEX1, whatever
@@ -299,7 +299,7 @@ Partial Public Class 窓2
             ' k ends at the last "\". For example, "C:\img\a.jpg" gives k = 7, FNAME "a.jpg" and
             ' FDIR "C:\img".
             For l = 1 To Len(FDT(BKBUFFC))
-                If Mid(FDT(BKBUFFC), l, 1) = "\" Then
+                If Mid(FDT(BKBUFFC), l, 1) = "\" Or Mid(FDT(BKBUFFC), l, 1) = "/" Then
                     k = l
                 End If
             Next l

@@ -101,12 +101,19 @@ Partial Public Class 窓2
 
                     On Error GoTo ERR3
 
-                    FileCopy(FDIR + "\ISVCatalog\" & CPFDIR & ".ctg", FDIR & "\ISVCatalog\" & ZEXT & ".ctg")
+                    ' A plain folder (no ISVCatalog) keeps its catalog in the work folder.
+                    Dim TOCTG As String = "\ISVCatalog"
+                    If Dir(FDIR & "\ISVCatalog", FileAttribute.Directory) = "ISVCatalog" Then
+                        FileCopy(FDIR + "\ISVCatalog\" & CPFDIR & ".ctg", FDIR & "\ISVCatalog\" & ZEXT & ".ctg")
+                    Else
+                        TOCTG = WORKDIR(窓NO)
+                        FileCopy(TOCTG & "\" & CPFDIR & ".ctg", TOCTG & "\" & ZEXT & ".ctg")
+                    End If
                     On Error GoTo ERR1
 
                     BKBUFF(2, BKBUFFC).Value = BKBUFF(2, BKBUFFC).Value + 20000 'na
                     BKBUFF(3, BKBUFFC).Value = FNAME 'fdt
-                    BKBUFF(12, BKBUFFC).Value = "\ISVCatalog\" & ZEXT & ".ctg"
+                    BKBUFF(12, BKBUFFC).Value = TOCTG & "\" & ZEXT & ".ctg"
 
                 End If
             Else
