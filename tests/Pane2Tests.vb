@@ -479,6 +479,49 @@ Public Class Pane2Tests
         Assert.False(Application.OpenForms.OfType(Of IMAGEEDIT).Any(Function(f) f.Visible))
     End Sub
 
+    ''' <summary>Opens folder d in the Folders tab and highlights its subfolder sub.</summary>
+    Private Sub OpenFolder(ByVal d As String, Optional ByVal [sub] As String = "")
+        W.TC.SelectedIndex = 0
+        W.DirListBox1.Path = d
+        Pump(100)
+        If [sub] <> "" Then
+            W.DirListBox1.SelectedIndex = W.DirListBox1.Items.IndexOf([sub])
+            Pump(100)
+        End If
+    End Sub
+
+    <Fact>
+    Public Sub FolderCopyPastesIntoHighlightedThenRefusesSameName()
+        Dim d = TempDir()
+        IO.Directory.CreateDirectory(IO.Path.Combine(d, "A"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(d, "B"))
+        MakeImage(IO.Path.Combine(d, "A", "a.jpg"), 20, 20, Color.Red)
+        OpenFolder(d, "A")
+        Assert.Equal("窓2 [" & IO.Path.GetFileName(d) & "]", W.Text)
+        CallMember(W, "フォルダコピーToolStripMenuItem_Click", W, EventArgs.Empty)
+        OpenFolder(d, "B")
+        CallMember(W, "フォルダー貼付ToolStripMenuItem_Click", W, EventArgs.Empty)
+        Assert.True(IO.File.Exists(IO.Path.Combine(d, "B", "A", "a.jpg")))
+        Assert.Empty(Said)
+        OpenFolder(d, "B")
+        CallMember(W, "フォルダー貼付ToolStripMenuItem_Click", W, EventArgs.Empty)
+        Assert.Equal({"移動先に同名のフォルダが存在します。"}, Said)
+    End Sub
+
+    <Fact>
+    Public Sub FilesOnTheClipboardPasteIntoTheHighlightedFolder()
+        Dim d = TempDir()
+        IO.Directory.CreateDirectory(IO.Path.Combine(d, "A"))
+        MakeImage(IO.Path.Combine(d, "x.jpg"), 20, 20, Color.Red)
+        OpenFolder(d)
+        W.FileListBox1.SetSelected(W.FileListBox1.Items.IndexOf("x.jpg"), True)
+        CallMember(W, "ファイルコピーToolStripMenuItem_Click", W, EventArgs.Empty)
+        OpenFolder(d, "A")
+        CallMember(W, "ファイル貼付ToolStripMenuItem1_Click_1", W, EventArgs.Empty)
+        Assert.True(IO.File.Exists(IO.Path.Combine(d, "A", "x.jpg")))
+        Assert.Empty(Said)
+    End Sub
+
     <Fact>
     Public Sub Pane1WindowButtonOpensPane2ShowingThumbnails()
         Assert.True(W.Visible)

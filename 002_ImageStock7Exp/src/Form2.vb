@@ -338,7 +338,7 @@ Partial Public Class 窓2
         X = 0
         ' X ends at the last backslash, e.g. "C:\A\B" gives X 5 and S1 "B".
         For A = 1 To Len(DIRCOPYA)
-            If Mid(DIRCOPYA, A, 1) = "\" Then
+            If Mid(DIRCOPYA, A, 1) = "\" Or Mid(DIRCOPYA, A, 1) = "/" Then
                 X = A
             End If
         Next

@@ -47,7 +47,7 @@ Partial Public Class 窓2
         ' NN ends at the last backslash. For "C:\Photos\Cats" NN is 10 and DIRN is "Cats"; for a
         ' drive root such as "C:\" DIRN is empty.
         For PN = 1 To Len(DirListBox1.Path)
-            If Mid(DirListBox1.Path, PN, 1) = "\" Then
+            If Mid(DirListBox1.Path, PN, 1) = "\" Or Mid(DirListBox1.Path, PN, 1) = "/" Then
                 NN = PN
             End If
         Next
@@ -388,7 +388,7 @@ Partial Public Class 窓2
             Dim PN As Integer
             Dim NN As Integer = 0
             For PN = 1 To Len(DirListBox1.Path)
-                If Mid(DirListBox1.Path, PN, 1) = "\" Then
+                If Mid(DirListBox1.Path, PN, 1) = "\" Or Mid(DirListBox1.Path, PN, 1) = "/" Then
                     NN = PN
                 End If
             Next

@@ -125,7 +125,7 @@ Partial Public Class 窓2
         ' gives "B"; a root such as "C:\" gives an empty name.
         For i = 1 To Len(Me.DirListBox1.Path) 'ディレクトリ名のカット　フォルダ階層を取得しDIRN(1)〜(3)にセット
             NA = Mid(Me.DirListBox1.Path, i, 1)
-            If NA = "\" Then
+            If NA = "\" Or NA = "/" Then
                 toppos = i
             End If
         Next i
