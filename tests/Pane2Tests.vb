@@ -522,6 +522,207 @@ Public Class Pane2Tests
         Assert.Empty(Said)
     End Sub
 
+    Private Sub Menu(ByVal item As String)
+        CallMember(W, item & "ToolStripMenuItem_Click", W, EventArgs.Empty)
+        Pump(100)
+    End Sub
+
+    ''' <summary>Clicks thumbnail n (press and release on its picture), with Shift when shift.</summary>
+    Private Sub ClickImage(ByVal n As Integer, Optional ByVal shift As Boolean = False)
+        Dim e = New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
+        CallMember(W, "PIC_MouseDown", W.PIC(n), e)
+        ' As Control.ModifierKeys gives with Shift held.
+        If shift Then DRGKEY = 2
+        CallMember(W, "PIC_MouseUp", W.PIC(n), e)
+    End Sub
+
+    Private Function Rows() As String
+        Return String.Join(" ", W.BUFF.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("C03").Value & ":" & r.Cells("C08").Value))
+    End Function
+
+    <Fact>
+    Public Sub ShiftClickSelectsTheRangeAndAllOrNone()
+        ShowImages(ImageFolder())
+        ClickImage(1)
+        ClickImage(3, shift:=True)
+        Assert.Equal("a.jpg:1 b.jpg:2 c.bmp:3", Rows())
+        Menu("選択解除")
+        Assert.Equal("a.jpg:0 b.jpg:0 c.bmp:0", Rows())
+        Menu("全選択")
+        Assert.Equal(3, W.INSEL)
+        Menu("選択解除")
+        Assert.Empty(Errs)
+    End Sub
+
+    <Fact>
+    Public Sub SortByNameThenByWidth()
+        Dim d = ImageFolder()
+        ShowImages(d)
+        W.SORTBOX.SelectedIndex = 3
+        Pump(100)
+        Assert.Equal("a.jpg:0 b.jpg:0 c.bmp:0", Rows())
+        W.SORTBOX.SelectedIndex = 6
+        Pump(100)
+        Assert.Equal("b.jpg:0 a.jpg:0 c.bmp:0", Rows())
+        Assert.Equal("b.jpg", W.TXNA(1).Text)
+        W.SORTBOX.SelectedIndex = 0
+        Pump(100)
+    End Sub
+
+    <Fact>
+    Public Sub LayoutsChangeThumbnailSize()
+        ShowImages(ImageFolder())
+        Dim w64 = W.PICB(1).Width
+        CallMember(W, "ToolStripMenuItem4_Click", W, EventArgs.Empty)
+        Assert.Equal(w64 + 64, W.PICB(1).Width)
+        Assert.Equal(W.PICB(1).Width, W.PICB(2).Left)
+        CallMember(W, "ToolStripMenuItem2_Click", W, EventArgs.Empty)
+        Assert.Equal(w64, W.PICB(1).Width)
+    End Sub
+
+    <Fact>
+    Public Sub LayoutSaveWritesIsbThatLoadReadsBack()
+        Dim d = ImageFolder()
+        ShowImages(d)
+        W.SORTBOX.SelectedIndex = 6
+        Pump(100)
+        Menu("Dir構成isb保存")
+        Assert.True(IO.File.Exists(IO.Path.Combine(d, "_ISconfig.isb")))
+        Menu("Dir構成isb読込")
+        Assert.Equal(3, W.BUFF.Rows.Count)
+        Assert.Equal(1, W.ISBF)
+        W.SORTBOX.SelectedIndex = 0
+        Pump(100)
+        Assert.Empty(Errs)
+    End Sub
+
+    <Fact>
+    Public Sub RotateAndFlipRewriteTheImageInAPlainFolder()
+        Dim d = ImageFolder()
+        ShowImages(d)
+        ClickImage(1)
+        Menu("右90回転")
+        Using b As New Bitmap(IO.Path.Combine(d, "a.jpg"))
+            Assert.Equal(New Size(300, 400), b.Size)
+        End Using
+        Assert.Equal(300, CInt(Row("a.jpg").Cells("C06").Value))
+        Assert.True(IO.File.Exists(Row("a.jpg").Cells("C12").Value))
+        Assert.Empty(Said)
+        Assert.Empty(Errs)
+    End Sub
+
+    <Fact>
+    Public Sub RenameImageInAPlainFolder()
+        Dim d = ImageFolder()
+        ShowImages(d)
+        ClickImage(2)
+        WhenShown(Of 名前入力)(Sub(f)
+                                f.TextBox1.Text = "q.jpg"
+                                f.Button1.PerformClick()
+                            End Sub)
+        Menu("名前変更")
+        Assert.True(IO.File.Exists(IO.Path.Combine(d, "q.jpg")))
+        Assert.Equal("a.jpg:0 q.jpg:0 c.bmp:0", Rows())
+        Assert.True(IO.File.Exists(Row("q.jpg").Cells("C12").Value))
+    End Sub
+
+    <Fact>
+    Public Sub BackReturnsToTheFolderShownBefore()
+        Dim d = ImageFolder()
+        Dim a = IO.Path.Combine(d, "A")
+        IO.Directory.CreateDirectory(a)
+        MakeImage(IO.Path.Combine(a, "x.jpg"), 20, 20, Color.Red)
+        ShowImages(d)
+        ShowImages(a)
+        Menu("戻り")
+        Pump(300)
+        Assert.Equal(d, W.DirListBox1.Path)
+        Assert.Equal("a.jpg:0 b.jpg:0 c.bmp:0", Rows())
+    End Sub
+
+    <Fact>
+    Public Sub ReselectRenumbersTheSelectionInRowOrder()
+        ShowImages(ImageFolder())
+        ClickImage(3)
+        ClickImage(1)
+        Menu("再選択")
+        Assert.Equal("a.jpg:1 b.jpg:0 c.bmp:2", Rows())
+    End Sub
+
+    <Fact>
+    Public Sub ForcedPatternRebuildRemakesTheCatalogs()
+        Dim d = ImageFolder()
+        ShowImages(d)
+        Menu("Dir構成isb保存")
+        IO.File.Delete(IO.Path.Combine(d, "ISVCatalog", "a.ctg"))
+        Menu("強制PAT作成読込")
+        Assert.True(IO.File.Exists(IO.Path.Combine(d, "ISVCatalog", "a.ctg")))
+        Assert.Equal(3, W.BUFF.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ScrollButtonsPageThroughTheThumbnails()
+        Dim d = TempDir()
+        For i = 1 To 150
+            MakeImage(IO.Path.Combine(d, Format(i, "000") & ".jpg"), 8, 8, Color.Red)
+        Next
+        ShowImages(d)
+        Assert.Equal("001.jpg", W.TXNA(1).Text)
+        CallMember(W, "VSBSW2_Click", W.VSBSW2, EventArgs.Empty)
+        Pump(100)
+        Assert.NotEqual("001.jpg", W.TXNA(1).Text)
+        CallMember(W, "VSBSW1_Click", W.VSBSW1, EventArgs.Empty)
+        Pump(100)
+        Assert.Equal("001.jpg", W.TXNA(1).Text)
+        CallMember(W, "PBASE_MouseWheel", W.PBASE, New MouseEventArgs(MouseButtons.None, 0, 0, 0, -120))
+        Pump(100)
+        Assert.NotEqual("001.jpg", W.TXNA(1).Text)
+    End Sub
+
+    <Fact>
+    Public Sub BlocksChangedAreSavedOnLeavingTheFolder()
+        Dim d = ImageFolder()
+        ShowImages(d)
+        Menu("Dir構成isb保存")
+        ClickImage(1)
+        ClickImage(3)
+        Menu("BLK登録")
+        Dim s = IO.Path.Combine(d, "S")
+        IO.Directory.CreateDirectory(s)
+        ShowImages(s)
+        ShowImages(d)
+        Assert.Equal(Row("a.jpg").Cells("C02").Value, Row("c.bmp").Cells("C02").Value)
+        Assert.NotEqual(Row("a.jpg").Cells("C02").Value, Row("b.jpg").Cells("C02").Value)
+    End Sub
+
+    <Fact>
+    Public Sub LinkedPane1FollowsPane2sFolder()
+        Dim d = TempDir()
+        IO.Directory.CreateDirectory(IO.Path.Combine(d, "A"))
+        OpenFolder(d)
+        CallMember(W, "連動SW_Click", W.連動SW, EventArgs.Empty)
+        Try
+            Assert.Equal(Color.LightGreen, W.連動SW.BackColor)
+            W.DirListBox1.Path = IO.Path.Combine(d, "A")
+            Pump(200)
+            Assert.Equal(IO.Path.Combine(d, "A"), W1.DirListBox1.Path)
+        Finally
+            CallMember(W, "連動SW_Click", W.連動SW, EventArgs.Empty)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ClosingPane2HandsTheButtonsToPane1()
+        W.Close()
+        Pump(200)
+        Assert.Equal(0, WOPENF(2))
+        Assert.True(W1.SBTNS.Visible)
+        Assert.Equal(1, ISMAINF)
+        CallMember(W1, "SBTN2_Click", W1.SBTN2, EventArgs.Empty)
+        Pump(200)
+        Assert.Equal(1, WOPENF(2))
+    End Sub
+
     <Fact>
     Public Sub Pane1WindowButtonOpensPane2ShowingThumbnails()
         Assert.True(W.Visible)
