@@ -136,6 +136,18 @@ Public Class Pane2Tests
     End Sub
 
     <Fact>
+    Public Sub MultiFolderDragListTakesEachImagesOwnFolder()
+        TwoFolders()
+        MultiDir(Sub(f) f.Button1.PerformClick())
+        ' S's a.jpg (row 3), then the top folder's c.bmp.
+        Click(4)
+        Click(3)
+        CallMember(W, "FILEL_SET")
+        Assert.Equal({CStr(W.ListBox4.Items(0)) & "\c.bmp", CStr(W.ListBox4.Items(1)) & "\a.jpg"}, filesL.OrderBy(Function(x) x.Length))
+        Assert.True(IO.File.Exists(filesL(0)) And IO.File.Exists(filesL(1)))
+    End Sub
+
+    <Fact>
     Public Sub MultiDirCancelLeavesPaneSingle()
         TwoFolders()
         MultiDir(Sub(f) f.Button2.PerformClick())

@@ -348,11 +348,11 @@ Partial Public Class 窓2
             ipath = ""
             For I = 0 To BUFF.Rows.Count - 1
                 If BUFF.Item("C08", I).Value > 0 Then
-                    ' DIRF below 2 takes the listed folder and the name in C03; otherwise the path
-                    ' is built from the stock number in C01.
+                    ' DIRF below 2 takes the row's folder (ListBox4 by C17) and the name in C03;
+                    ' otherwise the path is built from the stock number in C01.
                     If DIRF(窓NO) < 2 Then
                         ' IMG以外
-                        ipath = FileListBox1.Path
+                        ipath = ListBox4.Items(BUFF.Item("C17", I).Value)
                         i9 = BUFF.Item("C03", I).Value
                         filesL(ir) = ipath & "\" & i9
                     Else
