@@ -736,6 +736,57 @@ Public Class Pane2Tests
     End Sub
 
     <Fact>
+    Public Sub FilesTabRowClickSelectsTheImage()
+        ShowImages(ImageFolder())
+        W.TC.SelectedIndex = 2
+        Pump(100)
+        CallMember(W.BUFF, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(3, 1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        Assert.Equal("a.jpg:0 b.jpg:1 c.bmp:0", Rows())
+        Menu("選択解除")
+    End Sub
+
+    <Fact>
+    Public Sub SimilarImagesJoinABlockAndSameImageSelectsTheCopy()
+        Dim d = ImageFolder()
+        IO.File.Copy(IO.Path.Combine(d, "a.jpg"), IO.Path.Combine(d, "a2.jpg"))
+        ShowImages(d)
+        WhenShown(Of 同一画像条件)(Sub(f)
+                                  For Each c In {f.CheckBox1, f.CheckBox2, f.CheckBox4, f.CheckBox5}
+                                      c.Checked = False
+                                  Next
+                                  f.CheckBox3.Checked = True
+                                  f.Button1.PerformClick()
+                              End Sub)
+        Menu("類似画BLK登録")
+        Assert.Equal({"類似画登録 1 件登録しました。"}, Said)
+        Assert.Equal(Row("a.jpg").Cells("C02").Value, Row("a2.jpg").Cells("C02").Value)
+        Assert.NotEqual(Row("a.jpg").Cells("C02").Value, Row("b.jpg").Cells("C02").Value)
+        Menu("同一画像削除")
+        Assert.Equal(1, W.INSEL)
+        Assert.True(CInt(Row("a2.jpg").Cells("C08").Value) > 0)
+        Menu("選択解除")
+    End Sub
+
+    <Fact>
+    Public Sub WiderWindowTakesMorePanelsARow()
+        Dim d = TempDir()
+        For i = 1 To 40
+            MakeImage(IO.Path.Combine(d, Format(i, "000") & ".jpg"), 8, 8, Color.Red)
+        Next
+        ShowImages(d)
+        Dim perRow = Function() Enumerable.Range(1, 40).Count(Function(k) W.PICB(k).Visible AndAlso W.PICB(k).Top = W.PICB(1).Top)
+        Dim before = perRow()
+        Dim w0 = W.Width
+        W.Width = w0 + 3 * W.PICB(1).Width
+        CallMember(W, "窓2_ResizeEnd", W, EventArgs.Empty)
+        Pump(100)
+        Dim after = perRow()
+        W.Width = w0
+        CallMember(W, "窓2_ResizeEnd", W, EventArgs.Empty)
+        Assert.Equal(before + 3, after)
+    End Sub
+
+    <Fact>
     Public Sub Pane1WindowButtonOpensPane2ShowingThumbnails()
         Assert.True(W.Visible)
         Assert.Equal(1, WOPENF(2))

@@ -486,7 +486,7 @@ L10:
         MenuListB.Top = MSY
     End Sub
 
-    Private Sub BUFF_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub BUFF_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles BUFF.CellMouseClick
         Select Case DBGF
             Case 0 '_EXP
                 ' DBGF 0 takes a click in any column; DBGF 1 only in column 0.
