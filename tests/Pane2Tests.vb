@@ -787,6 +787,31 @@ Public Class Pane2Tests
     End Sub
 
     <Fact>
+    Public Sub LinkTurnsTheImageIntoAFolderLinkToPane1sSubfolder()
+        Dim d = ImageFolder()
+        Dim sd = IO.Path.Combine(d, "S")
+        IO.Directory.CreateDirectory(sd)
+        W1.TC.SelectedIndex = 0
+        W1.DirListBox1.Path = sd
+        Pump(100)
+        W1.TC.SelectedIndex = 1
+        Pump(300)
+        ShowImages(d)
+        Click(1)
+        Dim offered = 0
+        WhenShown(Of LKSEL)(Sub(f)
+                               offered = If(f.RadioButton3.Checked, 3, 0)
+                               f.Button1.PerformClick()
+                           End Sub)
+        Menu("リンク変換")
+        Assert.Equal(3, offered)
+        Assert.Empty(Said)
+        Assert.True(IO.File.Exists(IO.Path.Combine(d, "a.LKD")))
+        Assert.False(IO.File.Exists(IO.Path.Combine(d, "a.jpg")))
+        Assert.Equal("/S", Row("a.LKD").Cells("C13").Value)
+    End Sub
+
+    <Fact>
     Public Sub Pane1WindowButtonOpensPane2ShowingThumbnails()
         Assert.True(W.Visible)
         Assert.Equal(1, WOPENF(2))

@@ -65,7 +65,7 @@ Partial Public Class 窓2
                             CHK = Strings.Right(窓1.FileListBox1.Path, Len(窓1.FileListBox1.Path) - Len(FileListBox1.Path))
                             B = 0
                             For A = 1 To Len(CHK)
-                                If Mid(CHK, A, 1) = "\" Then B = B + 1
+                                If Mid(CHK, A, 1) = "\" Or Mid(CHK, A, 1) = "/" Then B = B + 1
                             Next
                             If B <> 1 Then
                                 LKTYPE = 0
