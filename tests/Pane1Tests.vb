@@ -774,4 +774,16 @@ Public Class Pane1Tests
         NoFaults()
     End Sub
 
+    <Fact>
+    Public Sub FileDeleteIsRefusedInALayoutFolder()
+        ShowImages()
+        Menu("Dir構成isb保存")
+        OpenFolder(D)
+        SelectFiles("a.jpg")
+        Menu("ファイル削除")
+        Assert.Contains("このフォルダには「isb」が作成されてます。「ImagesTAB」から削除してください。", Said)
+        Assert.True(IO.File.Exists(P("a.jpg")))
+        NoFaults()
+    End Sub
+
 End Class
