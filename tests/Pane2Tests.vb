@@ -812,6 +812,69 @@ Public Class Pane2Tests
     End Sub
 
     <Fact>
+    Public Sub BlockOutKeepsBlocksTogetherWhenSorting()
+        ShowImages(ImageFolder())
+        ClickImage(1)
+        ClickImage(3)
+        Menu("BLK登録")
+        Menu("選択解除")
+        If W.BLKOUTF = 0 Then CallMember(W, "BLKOUT_Click", W.BLKOUT, EventArgs.Empty)
+        W.SORTBOX.SelectedIndex = 7
+        Pump(100)
+        CallMember(W, "BLKOUT_Click", W.BLKOUT, EventArgs.Empty)
+        ' Ysize: c (200) then b (500); a (300) stays with c in its block.
+        Assert.Equal("c.bmp:0 a.jpg:0 b.jpg:0", Rows())
+        W.SORTBOX.SelectedIndex = 0
+        Pump(100)
+    End Sub
+
+    <Fact>
+    Public Sub FilesTabColumnSortReordersTheThumbnails()
+        ShowImages(ImageFolder())
+        W.TC.SelectedIndex = 2
+        Pump(100)
+        W.BUFF.Sort(W.BUFF.Columns("C03"), System.ComponentModel.ListSortDirection.Descending)
+        Pump(100)
+        Assert.Equal("c.bmp", W.TXNA(1).Text)
+        Assert.Equal(3, W.並FLG)
+        W.TC.SelectedIndex = 1
+        W.SORTBOX.SelectedIndex = 0
+        Pump(100)
+    End Sub
+
+    <Fact>
+    Public Sub DoubleClickOnAFolderImageOpensTheFolder()
+        Dim d = TempDir()
+        IO.Directory.CreateDirectory(IO.Path.Combine(d, "S"))
+        MakeImage(IO.Path.Combine(d, "S", "s.jpg"), 20, 20, Color.Blue)
+        MakeImage(IO.Path.Combine(d, "[LNKIMAGE]S.jpg"), 20, 20, Color.Gray)
+        MakeImage(IO.Path.Combine(d, "a.jpg"), 20, 20, Color.Red)
+        ShowImages(d)
+        Dim k = Enumerable.Range(1, 2).First(Function(i) W.TXNA(i).Text = "[LNKIMAGE]S.jpg")
+        CallMember(W, "PIC_DoubleClick", W.PIC(k), New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+        Pump(300)
+        Assert.Equal(IO.Path.Combine(d, "S"), W.DirListBox1.Path)
+        Assert.Equal("s.jpg:0", Rows())
+        Assert.Empty(Said)
+    End Sub
+
+    <Fact>
+    Public Sub DragOntoAPictureMovesTheSelectionThere()
+        Dim d = ImageFolder()
+        ShowImages(d)
+        ClickImage(3)
+        MDRAG = 1
+        DRGNO = 2
+        Dim data As New DataObject(DataFormats.FileDrop, {IO.Path.Combine(d, "c.bmp")})
+        CallMember(W, "PIC_DragEnter", W.PIC(1), New DragEventArgs(data, 1, 0, 0, DragDropEffects.All, DragDropEffects.None))
+        CallMember(W, "PIC_DragDrop", W.PIC(1), New DragEventArgs(data, 1, 0, 0, DragDropEffects.All, DragDropEffects.Move))
+        Pump(100)
+        Assert.Equal("c.bmp:0 a.jpg:0 b.jpg:0", Rows())
+        Assert.True(IO.File.Exists(IO.Path.Combine(d, "c.bmp")))
+        Assert.Empty(Said)
+    End Sub
+
+    <Fact>
     Public Sub Pane1WindowButtonOpensPane2ShowingThumbnails()
         Assert.True(W.Visible)
         Assert.Equal(1, WOPENF(2))
