@@ -245,6 +245,16 @@ Public Class Pane2Tests
             CallMember(f, "PIC1_MouseWheel", f.PIC1, New MouseEventArgs(MouseButtons.None, 0, 0, 0, -120))
             Assert.Equal(104, CInt(FieldOf(f, "ZOOM")))
             Assert.True(CInt(FieldOf(f, "PP4")) < 500)
+            ' Drag to pan: press, move (arms), move 20 px left, release; the mouse is placed by the
+            ' form's own position.
+            Dim e0 = New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
+            Cursor.Position = New Point(f.Left + 150, f.Top + 200)
+            CallMember(f, "PIC1_MouseDown", f.PIC1, e0)
+            CallMember(f, "PIC1_MouseMove", f.PIC1, e0)
+            Cursor.Position = New Point(f.Left + 130, f.Top + 200)
+            CallMember(f, "PIC1_MouseMove", f.PIC1, e0)
+            CallMember(f, "PIC1_MouseUp", f.PIC1, e0)
+            Assert.True(CInt(FieldOf(f, "OFX")) > 0)
             ' A wide window lays the picture beside the data.
             f.Size = New Size(700, 300)
             Assert.Equal(Orientation.Vertical, f.SC.Orientation)
