@@ -301,7 +301,7 @@ Partial Public Class 窓2
             For J = 0 To BUFF.Rows.Count - 1
 
                 If BUFF.Item("C08", J).Value = I Then
-                    CPBUFF.Add(FileListBox1.Path & "\" & BUFF.Item("C03", J).Value)
+                    CPBUFF.Add(ListBox4.Items(BUFF.Item("C17", J).Value) & "\" & BUFF.Item("C03", J).Value)
                     Exit For
                 End If
 
