@@ -64,7 +64,7 @@ Partial Public Class 窓1
                     If 窓2.TABP = 1 Then LKTYPE = 3           'タブ選択中の場合強制的にデフォルト
                     If PRGMODE = 0 Then
                         ' Window 2's path must begin with this folder's path, and the remainder
-                        ' must hold exactly one backslash. For example, C:\A with C:\A\B gives
+                        ' must hold exactly one separator ('\' or '/'). For example, C:\A with C:\A\B gives
                         ' "\B" and is accepted, while C:\A\B\C gives two backslashes and C:\AB
                         ' gives none, so both are rejected.
                         If Me.FileListBox1.Path = Microsoft.VisualBasic.Left(窓2.FileListBox1.Path, Len(Me.FileListBox1.Path)) Then
@@ -72,7 +72,7 @@ Partial Public Class 窓1
                             Dim KC As Integer
                             KC = 0
                             For I = 1 To Len(ND)
-                                If Mid(ND, I, 1) = "\" Then KC = KC + 1
+                                If Mid(ND, I, 1) = "\" Or Mid(ND, I, 1) = "/" Then KC = KC + 1
                             Next I
                             If KC <> 1 Then
                                 LKTYPE = 0
