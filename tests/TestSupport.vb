@@ -46,6 +46,19 @@ Module TestSupport
         tm.Start()
     End Sub
 
+    ''' <summary>Answers the next MsgBox the code shows with its first button.</summary>
+    Public Sub AnswerNextMsgBox()
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                Dim m = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)
+                                If m Is Nothing Then Exit Sub
+                                tm.Stop()
+                                tm.Dispose()
+                                m.Controls.OfType(Of Button)().First().PerformClick()
+                            End Sub
+        tm.Start()
+    End Sub
+
     ''' <summary>Makes a small image file of the given size.</summary>
     Public Function MakeImage(ByVal path As String, ByVal w As Integer, ByVal h As Integer, ByVal c As Color) As String
         Using b As New Bitmap(w, h)
