@@ -17,6 +17,10 @@ Public Class ImageStockStartTests
     End Function
 
     Private Sub ShowImages(ByVal d As String)
+        ShowImagesIn(W, d)
+    End Sub
+
+    Private Shared Sub ShowImagesIn(ByVal W As 窓1, ByVal d As String)
         W.TC.SelectedIndex = 0
         W.DirListBox1.Path = d
         Pump(100)
@@ -75,6 +79,30 @@ Public Class ImageStockStartTests
         Assert.NotEqual("", found)
         Process.Start("xdotool", "windowclose " & found.Split(vbLf)(0)).WaitForExit()
         Assert.Equal(0, W.BUFF.Rows.Cast(Of DataGridViewRow).Count(Function(r) r.Cells("C08").Value > 0))
+    End Sub
+
+    <Fact>
+    Public Sub ClosingPane1SavesTheChangedLayoutAndClosesEverything()
+        If WOPENF(2) > 0 Then ImageStock7Exp.My.MyProject.Forms.窓2.Close()
+        Dim d = ImageFolder()
+        ShowImages(d)
+        AnswerNextMsgBox()
+        CallMember(W, "Dir構成isb保存ToolStripMenuItem_Click", W, EventArgs.Empty)
+        If W.BLKINF = 0 Then CallMember(W, "BLKIN_Click", W, EventArgs.Empty)
+        Dim click = New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
+        CallMember(W, "PICA_Click", W.PICA(1), click)
+        CallMember(W, "PICA_Click", W.PICA(3), click)
+        CallMember(W, "BLK登録ToolStripMenuItem_Click", W, EventArgs.Empty)
+        W.Close()
+        Pump(200)
+        Assert.Equal(0, WOPENF(1))
+        Assert.False(Application.OpenForms.Cast(Of Form).Any(Function(f) f.Visible AndAlso (TypeOf f Is 窓1 OrElse TypeOf f Is MAIN)))
+        ' Started again, the folder shows the blocks as they were when 窓1 closed.
+        Dim again = StartImageStock()
+        ShowImagesIn(again, d)
+        Dim c02 = Function(n As String) again.BUFF.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("C03").Value = n).Cells("C02").Value
+        Assert.Equal(c02("a.jpg"), c02("c.bmp"))
+        Assert.NotEqual(c02("a.jpg"), c02("b.jpg"))
     End Sub
 
 End Class
