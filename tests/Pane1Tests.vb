@@ -786,4 +786,58 @@ Public Class Pane1Tests
         NoFaults()
     End Sub
 
+    <Fact>
+    Public Sub DoubleClickOnAFileLinkOpensItsFolderWithTheFileSelected()
+        ' a.jpg becomes a file link (LKF) to b.jpg, selected in 窓2 showing the subfolder sub.
+        Dim sd = IO.Directory.CreateDirectory(P("sub")).FullName
+        MakeImage(P("sub", "b.jpg"), 20, 20, Color.Blue)
+        MakeImage(P("a.jpg"), 20, 20, Color.Red)
+        OpenFolder(D)
+        CallMember(W, "SBTN2_Click", W.SBTN2, EventArgs.Empty)
+        Pump(200)
+        Dim W2 = ImageStock7Exp.My.MyProject.Forms.窓2
+        Try
+            W2.TC.SelectedIndex = 0
+            W2.DirListBox1.Path = sd
+            Pump(100)
+            W2.TC.SelectedIndex = 1
+            Pump(300)
+            CallMember(W2, "PIC_MouseDown", W2.PIC(1), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+            CallMember(W2, "PIC_MouseUp", W2.PIC(1), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+            W.TC.SelectedIndex = 1
+            Pump(300)
+            ClickImage(1)
+            WhenShown(Of LKSEL)(Sub(n) n.Button1.PerformClick())
+            Menu("リンク変換")
+            Assert.True(IO.File.Exists(P("a.LKF")))
+            CallMember(W, "PIC_DoubleClick", W.PIC(1), New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+            Pump(300)
+            Assert.Equal(sd, W.DirListBox1.Path)
+            Assert.Equal("b.jpg:1", Rows())
+        Finally
+            W2.Close()
+            Pump(100)
+        End Try
+        NoFaults()
+    End Sub
+
+    <Fact>
+    Public Sub InfoWindowShowsTheImageClickedInPane1()
+        ShowImages()
+        CallMember(W, "SBTN3_Click", W.SBTN3, EventArgs.Empty)
+        Pump(200)
+        Dim f = ImageStock7Exp.My.MyProject.Forms.情報表示
+        Try
+            ClickImage(2)
+            Assert.Equal("b.jpg", f.TX2.Text)
+            Assert.Equal("  20×  50", f.TX3.Text)
+            Assert.Equal(New Size(20, 50), f.PIC0.Image.Size)
+        Finally
+            f.Close()
+            Pump(100)
+        End Try
+        Assert.Equal(0, WOPENF(3))
+        NoFaults()
+    End Sub
+
 End Class

@@ -991,4 +991,30 @@ Public Class Pane2Tests
         Assert.True(ImageStock7Exp.My.MyProject.Forms.窓1.Visible)
     End Sub
 
+    <Fact>
+    Public Sub DoubleClickOnAFileLinkOpensItsFolderWithTheFileSelected()
+        ' a.jpg becomes a file link (LKF) to z.jpg, selected in 窓1 showing the subfolder S.
+        Dim d = ImageFolder()
+        Dim sd = IO.Path.Combine(d, "S")
+        IO.Directory.CreateDirectory(sd)
+        MakeImage(IO.Path.Combine(sd, "z.jpg"), 30, 30, Color.Yellow)
+        W1.TC.SelectedIndex = 0
+        W1.DirListBox1.Path = sd
+        Pump(100)
+        W1.TC.SelectedIndex = 1
+        Pump(300)
+        CallMember(W1, "PIC_MouseDown", W1.PIC(1), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        CallMember(W1, "PIC_MouseUp", W1.PIC(1), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        ShowImages(d)
+        Click(1)
+        WhenShown(Of LKSEL)(Sub(f) f.Button1.PerformClick())
+        Menu("リンク変換")
+        Assert.True(IO.File.Exists(IO.Path.Combine(d, "a.LKF")))
+        CallMember(W, "PIC_DoubleClick", W.PIC(1), New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+        Pump(300)
+        Assert.Equal(sd, W.DirListBox1.Path)
+        Assert.Equal("z.jpg:1", Rows())
+        Assert.Empty(Said)
+    End Sub
+
 End Class

@@ -155,9 +155,9 @@ Partial Public Class 窓1
                                     linkSaki = ListBox4.Items(BUFF.Item(16, C01).Value)
                                 End If
                                 If Microsoft.VisualBasic.Right(ULPTH, 3) = "LKD" Then
-                                    ' A leading "\" makes the stored path relative to linkSaki;
+                                    ' A leading "\" or "/" makes the stored path relative to linkSaki;
                                     ' otherwise it is used as is.
-                                    If Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, 1) = "\" Then
+                                    If Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, 1) = "\" Or Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, 1) = "/" Then
                                         ' Left drops Len(hDir) + 1 trailing characters; for LKD
                                         ' the "\" + hDir is put back, for other links the shorter
                                         ' path is used.
@@ -166,7 +166,7 @@ Partial Public Class 窓1
                                         LKDIR = Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, Len(BUFF.Item(13, C01).Value) - Len(hDir) - 1) + "\" + hDir
                                     End If
                                 Else
-                                    If Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, 1) = "\" Then
+                                    If Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, 1) = "\" Or Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, 1) = "/" Then
                                         LKDIR = linkSaki + Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, Len(BUFF.Item(13, C01).Value) - Len(hDir) - 1)
                                     Else
                                         LKDIR = Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, Len(BUFF.Item(13, C01).Value) - Len(hDir) - 1)
@@ -200,13 +200,13 @@ Partial Public Class 窓1
                                 linkSaki = ListBox4.Items(BUFF.Item(16, C01).Value)
                             End If
                             If Microsoft.VisualBasic.Right(ULPTH, 3) = "LKD" Then
-                                If Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, 1) = "\" Then
+                                If Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, 1) = "\" Or Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, 1) = "/" Then
                                     LKDIR = linkSaki + Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, Len(BUFF.Item(13, C01).Value) - Len(hDir) - 1) + "\" + hDir
                                 Else
                                     LKDIR = Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, Len(BUFF.Item(13, C01).Value) - Len(hDir) - 1) + "\" + hDir
                                 End If
                             Else
-                                If Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, 1) = "\" Then
+                                If Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, 1) = "\" Or Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, 1) = "/" Then
                                     LKDIR = linkSaki + Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, Len(BUFF.Item(13, C01).Value) - Len(hDir) - 1)
                                 Else
                                     LKDIR = Microsoft.VisualBasic.Left(BUFF.Item(13, C01).Value, Len(BUFF.Item(13, C01).Value) - Len(hDir) - 1)

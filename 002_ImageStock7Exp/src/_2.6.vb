@@ -113,8 +113,8 @@ Partial Public Class 窓2
                                     DIRX = ListBox4.Items(BUFF.Item(16, Ba).Value)
                                 End If
                                 If Strings.Right(B2, 3) = "LKD" Then
-                                    If Strings.Left(BUFF.Item(13, Ba).Value, 1) = "\" Then
-                                        ' A value starting with "\" is taken as relative and
+                                    If Strings.Left(BUFF.Item(13, Ba).Value, 1) = "\" Or Strings.Left(BUFF.Item(13, Ba).Value, 1) = "/" Then
+                                        ' A value starting with "\" or "/" is taken as relative and
                                         ' prefixed with DIRX; the last Len(LPATH) + 1 characters
                                         ' are cut and LPATH is added back, so LKD keeps the full
                                         ' path while other link kinds point one level up.
@@ -123,7 +123,7 @@ Partial Public Class 窓2
                                         LKDIR = Strings.Left(BUFF.Item(13, Ba).Value, Len(BUFF.Item(13, Ba).Value) - Len(LPATH) - 1) & "\" & LPATH
                                     End If
                                 Else
-                                    If Strings.Left(BUFF.Item(13, Ba).Value, 1) = "\" Then
+                                    If Strings.Left(BUFF.Item(13, Ba).Value, 1) = "\" Or Strings.Left(BUFF.Item(13, Ba).Value, 1) = "/" Then
                                         LKDIR = DIRX & Strings.Left(BUFF.Item(13, Ba).Value, Len(BUFF.Item(13, Ba).Value) - Len(LPATH) - 1)
                                     Else
                                         LKDIR = Strings.Left(BUFF.Item(13, Ba).Value, Len(BUFF.Item(13, Ba).Value) - Len(LPATH) - 1)
@@ -159,13 +159,13 @@ Partial Public Class 窓2
                                 DIRX = ListBox4.Items(BUFF.Item(16, Ba).Value)
                             End If
                             If Strings.Right(B2, 3) = "LKD" Then
-                                If Strings.Left(BUFF.Item(13, Ba).Value, 1) = "\" Then
+                                If Strings.Left(BUFF.Item(13, Ba).Value, 1) = "\" Or Strings.Left(BUFF.Item(13, Ba).Value, 1) = "/" Then
                                     LKDIR = DIRX & Strings.Left(BUFF.Item(13, Ba).Value, Len(BUFF.Item(13, Ba).Value) - Len(LPATH) - 1) & "\" & LPATH
                                 Else
                                     LKDIR = Strings.Left(BUFF.Item(13, Ba).Value, Len(BUFF.Item(13, Ba).Value) - Len(LPATH) - 1) & "\" & LPATH
                                 End If
                             Else
-                                If Strings.Left(BUFF.Item(13, Ba).Value, 1) = "\" Then
+                                If Strings.Left(BUFF.Item(13, Ba).Value, 1) = "\" Or Strings.Left(BUFF.Item(13, Ba).Value, 1) = "/" Then
                                     LKDIR = DIRX & Strings.Left(BUFF.Item(13, Ba).Value, Len(BUFF.Item(13, Ba).Value) - Len(LPATH) - 1)
                                 Else
                                     LKDIR = Strings.Left(BUFF.Item(13, Ba).Value, Len(BUFF.Item(13, Ba).Value) - Len(LPATH) - 1)
