@@ -75,10 +75,6 @@ Public Class Pane2Tests
         Return String.Join(",", W.BUFF.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(c).Value)))
     End Function
 
-    Private Sub Dump(ByVal t As String)
-        Console.WriteLine(t & " C00 " & Col("C00") & " C02 " & Col("C02") & " C08 " & Col("C08") & " INSEL " & W.INSEL & " BLKCNT " & W.BLKCNT & " SAID " & String.Join("|", Said) & " ERRS " & String.Join("|", Errs.Select(Function(x) x.ToString())))
-    End Sub
-
     ''' <summary>A folder with a.jpg, b.jpg, c.bmp and a subfolder S with a.jpg and z.jpg, both ISB-saved
     ''' (MultiDIR takes only such folders); 窓2 shows the top folder.</summary>
     Private Function TwoFolders() As String
