@@ -102,8 +102,9 @@ Public Class DatabaseTests
         MakeDatabase(IO.Path.Combine(D, "Image.isd"), "CREATE TABLE DATA (INO INTEGER" & cols & ")",
                      "CREATE TABLE NEXTSELNO (SEL INTEGER, S TEXT NOT NULL DEFAULT '')", "INSERT INTO NEXTSELNO VALUES (7, '7')")
 
-        AnswerNextMsgBox()                      ' the "CNT=0" message
-        NEWINOCHK()                             ' DATA empty: NEXTSELNO becomes the single row 1
+        Using AnswerNextMsgBox()                ' the "CNT=0" message
+            NEWINOCHK()                         ' DATA empty: NEXTSELNO becomes the single row 1
+        End Using
         Assert.Equal(1L, NEWINO())
         NEWINONEXT(1)
         Assert.Equal(2L, NEWINO())

@@ -86,8 +86,9 @@ Public Class ImageStockStartTests
         If WOPENF(2) > 0 Then ImageStock7Exp.My.MyProject.Forms.窓2.Close()
         Dim d = ImageFolder()
         ShowImages(d)
-        AnswerNextMsgBox()
-        CallMember(W, "Dir構成isb保存ToolStripMenuItem_Click", W, EventArgs.Empty)
+        Using AnswerNextMsgBox()
+            CallMember(W, "Dir構成isb保存ToolStripMenuItem_Click", W, EventArgs.Empty)
+        End Using
         If W.BLKINF = 0 Then CallMember(W, "BLKIN_Click", W, EventArgs.Empty)
         Dim click = New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
         CallMember(W, "PICA_Click", W.PICA(1), click)

@@ -46,8 +46,9 @@ Module TestSupport
         tm.Start()
     End Sub
 
-    ''' <summary>Answers the next MsgBox the code shows with its first button.</summary>
-    Public Sub AnswerNextMsgBox()
+    ''' <summary>Answers the next MsgBox the code shows with its first button, until the returned
+    ''' timer is disposed (so that it answers no later test's box).</summary>
+    Public Function AnswerNextMsgBox() As Timer
         Dim tm As New Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
                                 Dim m = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)
@@ -57,7 +58,8 @@ Module TestSupport
                                 m.Controls.OfType(Of Button)().First().PerformClick()
                             End Sub
         tm.Start()
-    End Sub
+        Return tm
+    End Function
 
     ''' <summary>Makes a small image file of the given size.</summary>
     Public Function MakeImage(ByVal path As String, ByVal w As Integer, ByVal h As Integer, ByVal c As Color) As String
