@@ -31,10 +31,10 @@ Public Class DialogTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        MsgTimer.Dispose()
         W.TC.SelectedIndex = 0
         W.DirListBox1.Path = SYSDIR
         Pump(100)
+        MsgTimer.Dispose()
     End Sub
 
     Private Shared ReadOnly Property F As ImageStock7Exp.My.MyProject.MyForms

@@ -30,10 +30,14 @@ Public Class ImageStockStartTests
 
     <Fact>
     Public Sub StartOpensPane1OnSysdirWithMainHidden()
-        Assert.True(W.Visible)
-        Assert.Equal(SYSDIR, W.DirListBox1.Path)
-        Assert.Equal(SYSDIR, W.FileListBox1.Path)
-        Assert.Contains("Debug", W.DirListBox1.Items.Cast(Of String))
+        ' Closed first: the tests before leave 窓1 open on their folders.
+        W.Close()
+        Pump(200)
+        Dim started = StartImageStock()
+        Assert.True(started.Visible)
+        Assert.Equal(SYSDIR, started.DirListBox1.Path)
+        Assert.Equal(SYSDIR, started.FileListBox1.Path)
+        Assert.Contains("Debug", started.DirListBox1.Items.Cast(Of String))
         Assert.False(ImageStock7Exp.My.MyProject.Forms.MAIN.Visible)
         Assert.Equal(0.0, ImageStock7Exp.My.MyProject.Forms.MAIN.Opacity)
         Assert.False(Application.OpenForms.OfType(Of TITLE).Any(Function(t) t.Visible))

@@ -38,11 +38,12 @@ Public Class Pane1Tests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        MsgTimer.Dispose()
-        RemoveHandler Application.ThreadException, AddressOf OnThrown
+        ' Still answering while the pane is reset (a changed layout may be saved on the way).
         W.TC.SelectedIndex = 0
         W.DirListBox1.Path = SYSDIR
         Pump(100)
+        MsgTimer.Dispose()
+        RemoveHandler Application.ThreadException, AddressOf OnThrown
     End Sub
 
     ''' <summary>No handler threw and no error box was shown.</summary>
