@@ -746,6 +746,39 @@ Public Class Pane1Tests
     End Sub
 
     <Fact>
+    Public Sub DragOutOfThePaneHandsTheSelectionToPane2()
+        ShowImages()
+        ClickImage(2)
+        Dim o = TempDir()
+        CallMember(W, "SBTN2_Click", W.SBTN2, EventArgs.Empty)
+        Pump(200)
+        Dim W2 = ImageStock7Exp.My.MyProject.Forms.窓2
+        W2.TC.SelectedIndex = 0
+        W2.DirListBox1.Path = o
+        Pump(100)
+        W2.TC.SelectedIndex = 1
+        Pump(300)
+        ' A user's drag with the mouse: press on b's picture, past 50 pixels, release over 窓2
+        ' (moved aside so that both can be seen).
+        W.Location = New Point(0, 0)
+        W2.Location = New Point(300, 330)
+        Pump(300)
+        Dim a = W.PIC(2).PointToScreen(New Point(5, 5))
+        Dim b = W2.PBASE.PointToScreen(New Point(W2.PBASE.Width - 60, W2.PBASE.Height - 60))
+        Dim user = Process.Start("xdotool", $"mousemove {a.X} {a.Y} sleep 0.2 mousedown 1 sleep 0.2 mousemove {a.X + 20} {a.Y + 20} sleep 0.2 mousemove {a.X + 80} {a.Y + 80} sleep 0.3 mousemove {b.X} {b.Y} sleep 0.3 mousemove {b.X + 5} {b.Y + 5} sleep 0.3 mouseup 1")
+        Do Until user.HasExited
+            Pump(100)
+        Loop
+        Pump(1000)
+        W2.Close()
+        ' Without Shift the files move.
+        Assert.True(IO.File.Exists(IO.Path.Combine(o, "b.jpg")))
+        Assert.False(IO.File.Exists(P("b.jpg")))
+        Assert.Equal("a.jpg:0 c.bmp:0", Rows())
+        NoFaults()
+    End Sub
+
+    <Fact>
     Public Sub DragOntoAPictureMovesTheSelectionThere()
         ShowImages()
         ClickImage(3)
