@@ -30,7 +30,9 @@ Public Class ImageStockStartTests
 
     <Fact>
     Public Sub StartOpensPane1OnSysdirWithMainHidden()
-        ' Closed first: the tests before leave 窓1 open on their folders.
+        ' Closed first: the tests before leave 窓1 open on their folders (and an open 窓2 would
+        ' take over from it).
+        If WOPENF(2) > 0 Then ImageStock7Exp.My.MyProject.Forms.窓2.Close()
         W.Close()
         Pump(200)
         Dim started = StartImageStock()
