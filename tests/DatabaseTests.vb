@@ -102,7 +102,7 @@ Public Class DatabaseTests
         MakeDatabase(IO.Path.Combine(D, "Image.isd"), "CREATE TABLE DATA (INO INTEGER" & cols & ")",
                      "CREATE TABLE NEXTSELNO (SEL INTEGER, S TEXT NOT NULL DEFAULT '')", "INSERT INTO NEXTSELNO VALUES (7, '7')")
 
-        Using AnswerNextMsgBox()                ' the "CNT=0" message
+        Using New MsgBoxAnswerer                ' the "CNT=0" message
             NEWINOCHK()                         ' DATA empty: NEXTSELNO becomes the single row 1
         End Using
         Assert.Equal(1L, NEWINO())

@@ -9,22 +9,12 @@ Public Class DialogTests
     Implements IDisposable
 
     Private ReadOnly W As 窓1 = StartImageStock()
+    Private ReadOnly Boxes As New MsgBoxAnswerer
     ''' <summary>Texts of the MsgBoxes the code showed; each is answered with its first button.</summary>
-    Private ReadOnly Said As New List(Of String)
-    Private ReadOnly MsgTimer As New Timer With {.Interval = 50}
+    Private ReadOnly Said As List(Of String) = Boxes.Said
     Private ReadOnly D As String = TempDir()
 
     Public Sub New()
-        AddHandler MsgTimer.Tick, Sub()
-                                      For Each m As Form In Application.OpenForms
-                                          If m.GetType().Name = "MessageBoxForm" AndAlso m.Visible Then
-                                              Said.Add(CStr(FieldOf(m, "msgbox_text")))
-                                              m.Controls.OfType(Of Button)().First().PerformClick()
-                                              Exit For
-                                          End If
-                                      Next
-                                  End Sub
-        MsgTimer.Start()
         MakeImage(P("a.jpg"), 40, 30, Color.Red)
         MakeImage(P("b.jpg"), 30, 40, Color.Blue)
         MakeImage(P("c.jpg"), 40, 30, Color.Red)
@@ -34,7 +24,7 @@ Public Class DialogTests
         W.TC.SelectedIndex = 0
         W.DirListBox1.Path = SYSDIR
         Pump(100)
-        MsgTimer.Dispose()
+        Boxes.Dispose()
     End Sub
 
     Private Shared ReadOnly Property F As ImageStock7Exp.My.MyProject.MyForms

@@ -8,21 +8,11 @@ Public Class IPETests
 
     Private ReadOnly D As String = TempDir()
     Private ReadOnly F As IPEMAIN
+    Private ReadOnly Boxes As New MsgBoxAnswerer
     ''' <summary>Texts of the MsgBoxes the code showed, each answered with its first button.</summary>
-    Private ReadOnly Said As New List(Of String)
-    Private ReadOnly MsgTimer As New Timer With {.Interval = 50}
+    Private ReadOnly Said As List(Of String) = Boxes.Said
 
     Public Sub New()
-        AddHandler MsgTimer.Tick, Sub()
-                                      For Each m As Form In Application.OpenForms
-                                          If m.GetType().Name = "MessageBoxForm" AndAlso m.Visible Then
-                                              Said.Add(CStr(FieldOf(m, "msgbox_text")))
-                                              m.Controls.OfType(Of Button)().First().PerformClick()
-                                              Exit For
-                                          End If
-                                      Next
-                                  End Sub
-        MsgTimer.Start()
         F = ImagePatternEditer7.My.MyProject.Forms.IPEMAIN
         F.Show()
         Pump(50)
@@ -32,7 +22,7 @@ Public Class IPETests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        MsgTimer.Dispose()
+        Boxes.Dispose()
         ' Each test starts on a new IPEMAIN; Load sets the module state again.
         ImagePatternEditer7.My.MyProject.Forms.IPEPMOVE = Nothing
         ImagePatternEditer7.My.MyProject.Forms.FINOUT = Nothing

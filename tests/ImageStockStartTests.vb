@@ -92,7 +92,7 @@ Public Class ImageStockStartTests
         If WOPENF(2) > 0 Then ImageStock7Exp.My.MyProject.Forms.窓2.Close()
         Dim d = ImageFolder()
         ShowImages(d)
-        Using AnswerNextMsgBox()
+        Using New MsgBoxAnswerer
             CallMember(W, "Dir構成isb保存ToolStripMenuItem_Click", W, EventArgs.Empty)
         End Using
         If W.BLKINF = 0 Then CallMember(W, "BLKIN_Click", W, EventArgs.Empty)

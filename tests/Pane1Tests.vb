@@ -8,29 +8,16 @@ Public Class Pane1Tests
     Implements IDisposable
 
     Private ReadOnly W As 窓1 = StartImageStock()
+    Private ReadOnly Boxes As New MsgBoxAnswerer
     ''' <summary>Texts of the MsgBoxes the code showed.</summary>
-    Private ReadOnly Said As New List(Of String)
+    Private ReadOnly Said As List(Of String) = Boxes.Said
     ''' <summary>Buttons to press on the next MsgBoxes, in turn; the first button when empty.</summary>
-    Private ReadOnly Answers As New Queue(Of String)
+    Private ReadOnly Answers As Queue(Of String) = Boxes.Answers
     Private ReadOnly Thrown As New List(Of Exception)
-    Private ReadOnly MsgTimer As New Timer With {.Interval = 50}
     Private ReadOnly D As String = TempDir()
 
     Public Sub New()
         AddHandler Application.ThreadException, AddressOf OnThrown
-        AddHandler MsgTimer.Tick, Sub()
-                                      For Each m As Form In Application.OpenForms
-                                          If m.GetType().Name = "MessageBoxForm" AndAlso m.Visible Then
-                                              Said.Add(CStr(FieldOf(m, "msgbox_text")))
-                                              Dim bs = m.Controls.OfType(Of Button)()
-                                              Dim a = If(Answers.Count > 0, Answers.Dequeue(), "")
-                                              Dim b = If(bs.FirstOrDefault(Function(x) x.Text.Replace("&", "") = a), bs.First())
-                                              b.PerformClick()
-                                              Exit For
-                                          End If
-                                      Next
-                                  End Sub
-        MsgTimer.Start()
     End Sub
 
     Private Sub OnThrown(ByVal sender As Object, ByVal e As Threading.ThreadExceptionEventArgs)
@@ -42,7 +29,7 @@ Public Class Pane1Tests
         W.TC.SelectedIndex = 0
         W.DirListBox1.Path = SYSDIR
         Pump(100)
-        MsgTimer.Dispose()
+        Boxes.Dispose()
         RemoveHandler Application.ThreadException, AddressOf OnThrown
     End Sub
 

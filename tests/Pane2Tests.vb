@@ -7,25 +7,15 @@ Imports ImageStock7Exp.IS標準Module1
 Public Class Pane2Tests
     Implements IDisposable
 
+    Private ReadOnly Boxes As New MsgBoxAnswerer
     ''' <summary>Texts of the MsgBoxes the code showed, each answered with its first button.</summary>
-    Private ReadOnly Said As New List(Of String)
-    Private ReadOnly MsgTimer As New Timer With {.Interval = 50}
+    Private ReadOnly Said As List(Of String) = Boxes.Said
     Private ReadOnly Errs As New List(Of Exception)
     Private ReadOnly OnErr As Threading.ThreadExceptionEventHandler = Sub(s, e) Errs.Add(e.Exception)
     Private ReadOnly W1 As 窓1 = StartImageStock()
     Private ReadOnly W As 窓2
 
     Public Sub New()
-        AddHandler MsgTimer.Tick, Sub()
-                                      For Each m As Form In Application.OpenForms
-                                          If m.GetType().Name = "MessageBoxForm" AndAlso m.Visible Then
-                                              Said.Add(CStr(FieldOf(m, "msgbox_text")))
-                                              m.Controls.OfType(Of Button)().First().PerformClick()
-                                              Exit For
-                                          End If
-                                      Next
-                                  End Sub
-        MsgTimer.Start()
         AddHandler Application.ThreadException, OnErr
         CallMember(W1, "SBTN2_Click", W1.SBTN2, EventArgs.Empty)
         Pump(200)
@@ -33,7 +23,7 @@ Public Class Pane2Tests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        MsgTimer.Dispose()
+        Boxes.Dispose()
         RemoveHandler Application.ThreadException, OnErr
     End Sub
 

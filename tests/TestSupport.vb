@@ -46,21 +46,6 @@ Module TestSupport
         tm.Start()
     End Sub
 
-    ''' <summary>Answers the next MsgBox the code shows with its first button, until the returned
-    ''' timer is disposed (so that it answers no later test's box).</summary>
-    Public Function AnswerNextMsgBox() As Timer
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                Dim m = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)
-                                If m Is Nothing Then Exit Sub
-                                tm.Stop()
-                                tm.Dispose()
-                                m.Controls.OfType(Of Button)().First().PerformClick()
-                            End Sub
-        tm.Start()
-        Return tm
-    End Function
-
     ''' <summary>Makes a small image file of the given size.</summary>
     Public Function MakeImage(ByVal path As String, ByVal w As Integer, ByVal h As Integer, ByVal c As Color) As String
         Using b As New Bitmap(w, h)
@@ -101,3 +86,31 @@ Module TestSupport
     End Function
 
 End Module
+
+''' <summary>Answers every MsgBox the code shows until disposed (so that it answers no later
+''' test's box): with the next queued button text, else the first button; keeps the texts shown.</summary>
+Public Class MsgBoxAnswerer
+    Implements IDisposable
+
+    Public ReadOnly Said As New List(Of String)
+    Public ReadOnly Answers As New Queue(Of String)
+    Private ReadOnly Tm As New Timer With {.Interval = 50}
+
+    Public Sub New()
+        AddHandler Tm.Tick, Sub()
+                                Dim m = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)
+                                If m Is Nothing Then Exit Sub
+                                Said.Add(CStr(FieldOf(m, "msgbox_text")))
+                                Dim bs = m.Controls.OfType(Of Button)()
+                                Dim a = If(Answers.Count > 0, Answers.Dequeue(), "")
+                                Dim b = If(bs.FirstOrDefault(Function(x) x.Text.Replace("&", "") = a), bs.First())
+                                b.PerformClick()
+                            End Sub
+        Tm.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Tm.Dispose()
+    End Sub
+
+End Class
