@@ -62,6 +62,19 @@ Public Class Pane1Tests
                             End Sub)
     End Sub
 
+    ''' <summary>Opens 窓2 with 窓1's 窓 button and shows folder d in its Images tab.</summary>
+    Private Function Pane2On(ByVal d As String) As 窓2
+        CallMember(W, "SBTN2_Click", W.SBTN2, EventArgs.Empty)
+        Pump(200)
+        Dim W2 = ImageStock7Exp.My.MyProject.Forms.窓2
+        W2.TC.SelectedIndex = 0
+        W2.DirListBox1.Path = d
+        Pump(100)
+        W2.TC.SelectedIndex = 1
+        Pump(300)
+        Return W2
+    End Function
+
     Private Sub Menu(ByVal item As String)
         CallMember(W, item & "ToolStripMenuItem_Click", W, EventArgs.Empty)
         Pump(100)
@@ -488,14 +501,7 @@ Public Class Pane1Tests
         ShowImages()
         Dim o = TempDir()
         MakeImage(IO.Path.Combine(o, "x.jpg"), 30, 30, Color.Red)
-        CallMember(W, "SBTN2_Click", W.SBTN2, EventArgs.Empty)
-        Pump(200)
-        Dim W2 = ImageStock7Exp.My.MyProject.Forms.窓2
-        W2.TC.SelectedIndex = 0
-        W2.DirListBox1.Path = o
-        Pump(100)
-        W2.TC.SelectedIndex = 1
-        Pump(300)
+        Dim W2 = Pane2On(o)
         W2.BUFF_INPFSET(0)
         ' The drag started on x's picture in 窓2.
         MDRAG = 1
@@ -737,14 +743,7 @@ Public Class Pane1Tests
         ShowImages()
         ClickImage(2)
         Dim o = TempDir()
-        CallMember(W, "SBTN2_Click", W.SBTN2, EventArgs.Empty)
-        Pump(200)
-        Dim W2 = ImageStock7Exp.My.MyProject.Forms.窓2
-        W2.TC.SelectedIndex = 0
-        W2.DirListBox1.Path = o
-        Pump(100)
-        W2.TC.SelectedIndex = 1
-        Pump(300)
+        Dim W2 = Pane2On(o)
         ' A user's drag with the mouse: press on b's picture, past 50 pixels, release over 窓2
         ' (moved aside so that both can be seen).
         W.Location = New Point(0, 0)
@@ -814,15 +813,8 @@ Public Class Pane1Tests
         MakeImage(P("sub", "b.jpg"), 20, 20, Color.Blue)
         MakeImage(P("a.jpg"), 20, 20, Color.Red)
         OpenFolder(D)
-        CallMember(W, "SBTN2_Click", W.SBTN2, EventArgs.Empty)
-        Pump(200)
-        Dim W2 = ImageStock7Exp.My.MyProject.Forms.窓2
+        Dim W2 = Pane2On(sd)
         Try
-            W2.TC.SelectedIndex = 0
-            W2.DirListBox1.Path = sd
-            Pump(100)
-            W2.TC.SelectedIndex = 1
-            Pump(300)
             CallMember(W2, "PIC_MouseDown", W2.PIC(1), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
             CallMember(W2, "PIC_MouseUp", W2.PIC(1), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
             W.TC.SelectedIndex = 1
