@@ -745,9 +745,11 @@ Public Class Pane1Tests
         Dim o = TempDir()
         Dim W2 = Pane2On(o)
         ' A user's drag with the mouse: press on b's picture, past 50 pixels, release over 窓2
-        ' (moved aside so that both can be seen).
+        ' (moved aside and raised so that both can be seen).
         W.Location = New Point(0, 0)
         W2.Location = New Point(300, 330)
+        W2.Activate()
+        W.Activate()
         Pump(300)
         Dim a = W.PIC(2).PointToScreen(New Point(5, 5))
         Dim b = W2.PBASE.PointToScreen(New Point(W2.PBASE.Width - 60, W2.PBASE.Height - 60))
