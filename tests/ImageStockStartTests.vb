@@ -83,7 +83,7 @@ Public Class ImageStockStartTests
             If found <> "" Then Exit For
         Next
         Assert.NotEqual("", found)
-        Process.Start("xdotool", "windowkill " & found.Split(vbLf)(0)).WaitForExit()
+        Started("IMGDSP3.exe").Kill()
         Assert.Equal(0, W.BUFF.Rows.Cast(Of DataGridViewRow).Count(Function(r) r.Cells("C08").Value > 0))
     End Sub
 

@@ -696,25 +696,6 @@ Public Class Pane1Tests
         NoFaults()
     End Sub
 
-    ''' <summary>The program this test host started whose command line names exe, waited for up to 30 s.</summary>
-    Private Function Started(ByVal exe As String) As Process
-        Dim me0 = Process.GetCurrentProcess().Id.ToString()
-        For i = 1 To 300
-            For Each pd In IO.Directory.GetDirectories("/proc")
-                Dim id = IO.Path.GetFileName(pd)
-                If Not IsNumeric(id) Then Continue For
-                Try
-                    Dim stat = IO.File.ReadAllText(pd & "/stat")
-                    Dim ppid = stat.Substring(stat.LastIndexOf(")"c) + 2).Split(" "c)(1)
-                    If ppid = me0 AndAlso IO.File.ReadAllText(pd & "/cmdline").Contains(exe) Then Return Process.GetProcessById(CInt(id))
-                Catch ex As Exception
-                End Try
-            Next
-            Pump(100)
-        Next
-        Return Nothing
-    End Function
-
     <Fact>
     Public Sub FileListShowImageHandsTheSelectedFilesToTheViewer()
         MakeImage(P("a.jpg"), 20, 20, Color.Red)

@@ -139,17 +139,10 @@ Public Class Pane2Tests
         MultiDir(Sub(f) f.Button1.PerformClick())
         Click(4)
         Click(3)
-        Dim before = Process.GetProcesses().Select(Function(x) x.Id).ToList()
         Menu("選択画像表示")
         ' In the order picked, as text the viewer reads.
         Assert.Equal(CStr(W.ListBox4.Items(1)) & "\a.jpg" & vbLf & CStr(W.ListBox4.Items(0)) & "\c.bmp", Clipboard.GetText())
-        Pump(2000)
-        For Each x In Process.GetProcesses().Where(Function(q) Not before.Contains(q.Id))
-            Try
-                If IO.File.ReadAllText("/proc/" & x.Id & "/cmdline").Contains("IMGDSP3.exe") Then x.Kill()
-            Catch ex As Exception
-            End Try
-        Next
+        Started("IMGDSP3.exe").Kill()
     End Sub
 
     <Fact>

@@ -79,6 +79,25 @@ Module TestSupport
         Return ImageStock7Exp.My.MyProject.Forms.窓1
     End Function
 
+    ''' <summary>The program this test host started whose command line names exe, waited for up to 30 s.</summary>
+    Public Function Started(ByVal exe As String) As Process
+        Dim me0 = Process.GetCurrentProcess().Id.ToString()
+        For i = 1 To 300
+            For Each pd In IO.Directory.GetDirectories("/proc")
+                Dim id = IO.Path.GetFileName(pd)
+                If Not IsNumeric(id) Then Continue For
+                Try
+                    Dim stat = IO.File.ReadAllText(pd & "/stat")
+                    Dim ppid = stat.Substring(stat.LastIndexOf(")"c) + 2).Split(" "c)(1)
+                    If ppid = me0 AndAlso IO.File.ReadAllText(pd & "/cmdline").Contains(exe) Then Return Process.GetProcessById(CInt(id))
+                Catch ex As Exception
+                End Try
+            Next
+            Pump(100)
+        Next
+        Return Nothing
+    End Function
+
     Public Function TempDir() As String
         Dim d = IO.Path.Combine(IO.Path.GetTempPath(), "ist" & Guid.NewGuid().ToString("N").Substring(0, 8))
         IO.Directory.CreateDirectory(d)
