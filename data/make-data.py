@@ -23,14 +23,20 @@ def make(name, tables, rows=()):
     db.close()
 
 
-# Patterns 1..3: a base of the picture size plus a margin, PIC1 inside it, the file name below.
-rows = []
+# Every slot, as the editor writes them (DBBUF初期設定): 200 patterns unnamed and unused, each with ten
+# rows SEL 0..9 (Base 265 by 265 and in use, the rest unused and of zero size). Patterns 1..3 then get a
+# base of the picture size plus a margin, PIC1 inside it and the file name below.
+NAMES = ["Base", "PIC1", "PIC2", "PIC3", "PIC4", "PIC5", "PIC6", "TX1(INO)", "TX2(FName)", "TX3(Size)"]
+TNOS = [0, 1, 1, 1, 1, 1, 1, 2, 3, 4]
+names = {p: ("", 0) for p in range(1, 201)}
+items = {(p - 1) * 10 + sel + 1: (p, sel, 1 if sel == 0 else 0, NAMES[sel], TNOS[sel], 0, 0) + ((265, 265) if sel == 0 else (0, 0))
+         for p in range(1, 201) for sel in range(10)}
 for p, s in ((1, 64), (2, 96), (3, 128)):
-    rows.append(("INSERT INTO PATNAME VALUES (?, ?, 1)", (p, "□%d" % s)))
-    for sel, tname, tno, box in ((0, "Base", 0, (0, 0, s + 12, s + 32)),
-                                 (1, "PIC1", 1, (6, 6, s, s)),
-                                 (8, "TX2(FName)", 3, (6, s + 8, s, 18))):
-        rows.append(("INSERT INTO PATDATA VALUES (?, ?, ?, 1, ?, ?, ?, ?, ?, ?)", ((p - 1) * 10 + sel + 1, p, sel, tname, tno) + box))
+    names[p] = ("□%d" % s, 1)
+    for sel, box in ((0, (0, 0, s + 12, s + 32)), (1, (6, 6, s, s)), (8, (6, s + 8, s, 18))):
+        items[(p - 1) * 10 + sel + 1] = (p, sel, 1, NAMES[sel], TNOS[sel]) + box
+rows = [("INSERT INTO PATNAME VALUES (?, ?, ?)", (p,) + names[p]) for p in sorted(names)]
+rows += [("INSERT INTO PATDATA VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", (k,) + items[k]) for k in sorted(items)]
 make("Pat.ipe", PAT, rows)
 make("SPat.ipe", PAT)
 make("_ISconfig.isb", ISB)

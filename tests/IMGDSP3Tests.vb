@@ -40,8 +40,9 @@ Public Class IMGDSP3Tests
 
     <Fact>
     Public Sub ClipboardListFromImageStockOpensFirstImage()
-        ' Started as ImageStock starts it, in its own process, with the paths on the clipboard as text.
-        Clipboard.SetText("file://" & A & vbLf & B)
+        ' Started as ImageStock starts it, in its own process, with the paths on the clipboard as text;
+        ' a line that names no file is no path (the viewer died on it).
+        Clipboard.SetText("hello world" & vbLf & "file://" & A & vbLf & B)
         Dim p = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(SystemDir, "IMGDSP3.exe") & """ CLIPBOARD") With {.UseShellExecute = False})
         Try
             Dim found As String = ""

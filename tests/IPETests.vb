@@ -321,6 +321,8 @@ Public Class IPETests
     <Fact>
     Public Sub LoadShowsSlot1AndProtectsTheSystemSlots()
         IO.File.Copy(IO.Path.Combine(IPE標準Module1.PRGDIR, "Pat.ipe"), IO.Path.Combine(D, "Pat.ipe"))
+        ' Slots a file loaded before left: Pat.ipe's own rows replace them.
+        F.DBPNAME(10) = "x" : F.DBPUSEF(10) = 1 : F.DBPDT(3, 1) = 1
         WhenShown(Of FINOUT)(Sub(dlg)
                                  dlg.TXDIR.Text = D
                                  dlg.FLIST.SelectedIndex = dlg.FLIST.Items.IndexOf("Pat.ipe")
@@ -332,6 +334,8 @@ Public Class IPETests
         Assert.Equal(1, F.DGV(1, 1).Value)
         Assert.Equal(F.DGV(6, 0).Value, F.BASE.Width)
         Assert.Equal("[  2]□96", F.CBOX.Items(1))
+        Assert.Equal("[ 10]新規", F.CBOX.Items(9))
+        Assert.Equal(0, F.DGV(1, 2).Value)
         Assert.Equal(1, F.PROTECT)
         Assert.True(F.登録.Enabled)
         F.CHKBTN.PerformClick()

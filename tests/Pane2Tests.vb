@@ -187,9 +187,11 @@ Public Class Pane2Tests
     <Fact>
     Public Sub FormatSwitchListsPreviewsAndAppliesLayout()
         ShowImages(ImageFolder())
-        Dim rows = 0, names = "", preview = False
+        Dim rows = 0, names = "", preview = False, whole = False
         WhenShown(Of Format入替)(Sub(f)
                                    rows = f.DGV.RowCount
+                                   ' 決定 and キャンセル show whole in the form scaled for this font.
+                                   whole = f.ClientRectangle.Contains(f.Button1.Bounds) And f.ClientRectangle.Contains(f.Button2.Bounds)
                                    names = f.DGV(1, 0).Value & "," & f.DGV(1, 2).Value
                                    CallMember(f, "DGV_CellClick", f.DGV, New DataGridViewCellEventArgs(1, 2))
                                    preview = f.PNL.Visible And f.PIC1.Visible
@@ -200,6 +202,7 @@ Public Class Pane2Tests
             Assert.Equal(201, rows)
             Assert.Equal("現行ISB,□96", names)
             Assert.True(preview)
+            Assert.True(whole)
             Assert.Equal(2, WISENO(2))
             ' □96: picture slot 96 wide, base 108 by 128.
             Assert.Equal(96, WDBPDT(2, 1, 5))

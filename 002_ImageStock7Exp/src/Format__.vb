@@ -6,8 +6,10 @@ Public Class Format入替
     Private Sub Format入替_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The flag stays 1 while this form exists. Disposed, cancel and confirm all reset it to 0.
         Format入替OPENF = 1
-        FX = 502
-        FY = 355
+        ' The designer's size, scaled as AutoScaleMode.Font has scaled the controls from the
+        ' designer's font (AutoScaleDimensions 6 by 12) to this one.
+        FX = 502 * CurrentAutoScaleDimensions.Width / 6
+        FY = 355 * CurrentAutoScaleDimensions.Height / 12
         Me.Width = FX
         Me.Height = FY
         Call 初期設定()

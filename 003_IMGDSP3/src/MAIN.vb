@@ -106,11 +106,12 @@ Public Class MAIN
                         ListBox1.Items.Add(aStr)
                     End While
                 End If
-                ' Under Mono a file list from another process arrives only as text, one path a line.
+                ' Under Mono a file list from another process arrives only as text, one path a line;
+                ' other text on the clipboard is no file list, so only lines naming a file are taken.
                 If ListBox1.Items.Count = 0 AndAlso Clipboard.ContainsText Then
                     For Each aStr In Clipboard.GetText().Split(New Char() {vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
                         If aStr.StartsWith("file://") Then aStr = New Uri(aStr).LocalPath
-                        ListBox1.Items.Add(aStr)
+                        If IO.File.Exists(aStr) Then ListBox1.Items.Add(aStr)
                     Next
                 End If
             Case 2
