@@ -154,6 +154,18 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub SameImageAsStartedNeedsEveryCriterion()
+        ' The conditions as the start sets them (MAIN's 初期設定; the window flags it clears are kept).
+        Dim open = CType(WOPENF.Clone(), Integer())
+        F.MAIN.初期設定()
+        open.CopyTo(WOPENF, 0)
+        ShowImages(D)
+        Menu("同一画像削除")
+        ' Only c.jpg, the copy of a.jpg (not in a.jpg's block); b.jpg matches a.jpg only in file size.
+        Assert.Equal("BLK化されていない同一画像が 1 件あります。BLK化してから再度選択して下さい。", Said.Last)
+    End Sub
+
+    <Fact>
     Public Sub ImageEditShowsTheSelectedImages()
         ShowImages(D)
         Menu("全選択")

@@ -247,7 +247,7 @@ Public Class Pane1Tests
     End Sub
 
     <Fact>
-    Public Sub SortByNameThenByWidth()
+    Public Sub SortByNameThenByWidthThenByAspect()
         MakeImage(P("z.jpg"), 10, 10, Color.Red)
         MakeImage(P("m.jpg"), 30, 30, Color.Red)
         MakeImage(P("b.jpg"), 20, 20, Color.Red)
@@ -262,6 +262,11 @@ Public Class Pane1Tests
         Pump(100)
         Assert.Equal("z.jpg b.jpg m.jpg", order())
         Assert.Equal("z.jpg", W.TXNA(1).Text)
+        ' The aspect sort keeps its own label (it sorts on C15, as SPCode順 does).
+        W.SORTBOX.SelectedIndex = 8
+        Pump(100)
+        Assert.Equal("XYsize順", W.SORTBOX.Text)
+        Assert.StartsWith(" 順列[XYsize順]", W.STDSP3.Text)
         NoFaults()
     End Sub
 
@@ -342,6 +347,7 @@ Public Class Pane1Tests
         End Using
         Assert.Equal(30, CInt(Row("a.jpg").Cells("C06").Value))
         Assert.Equal(0, CInt(Row("a.jpg").Cells("C08").Value))
+        Assert.Equal(" 選択IMG[0 件選択中]", W.STDSP4.Text)
         Assert.NotNull(W.PIC(1).Image)
         ' c.bmp: green left half, red right half; flipped left to right.
         Using b As New Bitmap(60, 20)
@@ -369,6 +375,7 @@ Public Class Pane1Tests
         Assert.True(IO.File.Exists(P("q.jpg")))
         Assert.False(IO.File.Exists(P("b.jpg")))
         Assert.Equal("a.jpg:0 q.jpg:0 c.bmp:0", Rows())
+        Assert.Equal(" 選択IMG[0 件選択中]", W.STDSP4.Text)
         Assert.True(IO.File.Exists(Row("q.jpg").Cells("C12").Value))
         NoFaults()
     End Sub
@@ -388,6 +395,7 @@ Public Class Pane1Tests
         Assert.True(IO.File.Exists(P("p01.jpg")))
         Assert.True(IO.File.Exists(P("p02.bmp")))
         Assert.Equal("p01.jpg:0 b.jpg:0 p02.bmp:0", Rows())
+        Assert.Equal(" 選択IMG[0 件選択中]", W.STDSP4.Text)
         Assert.True(IO.File.Exists(Row("p02.bmp").Cells("C12").Value))
         NoFaults()
     End Sub
@@ -675,10 +683,18 @@ Public Class Pane1Tests
         W.TC.SelectedIndex = 1
         Pump(300)
         Dim k = Enumerable.Range(1, 2).First(Function(i) W.TXNA(i).Text = "[LNKIMAGE]S.jpg")
-        CallMember(W, "PIC_DoubleClick", W.PIC(k), New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+        ' A user's double-click with the mouse: its last release must not select in the folder opened.
+        W.Activate()
         Pump(300)
+        Dim a = W.PIC(k).PointToScreen(New Point(5, 5))
+        Dim user = Process.Start("xdotool", $"mousemove {a.X} {a.Y} sleep 0.3 click --repeat 2 --delay 80 1")
+        Do Until user.HasExited
+            Pump(50)
+        Loop
+        Pump(500)
         Assert.Equal(P("S"), W.DirListBox1.Path)
         Assert.Equal("s.jpg:0", Rows())
+        Assert.Empty(Said)
         NoFaults()
     End Sub
 

@@ -191,6 +191,7 @@ Partial Public Class 窓1
                 BUFF(3, i).Value = fname1 & sName
                 BUFF(12, i).Value = If(Dir(path1 & "\ISVCatalog", FileAttribute.Directory) = "ISVCatalog", "\ISVCatalog", WORKDIR(窓NO)) & "\" & fname1 & ".ctg"
                 BUFF(8, i).Value = 0
+                INSEL -= 1
                 For j = 0 To 17
                     BUFF(j, i).Style.BackColor = Color.White
                 Next j
@@ -427,6 +428,7 @@ JIKKOU7:
                     FileCopy(WORKDIR(窓NO) & "\" & jibun, fname1 & "\ISVCatalog\" & jibun)
                 End If
                 BUFF(8, i).Value = 0 'SELECTを外す
+                INSEL -= 1
             End If
         Next i
         PROCBAR.Visible = False

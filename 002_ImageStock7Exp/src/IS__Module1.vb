@@ -1522,6 +1522,7 @@ err_catch:
                                         窓1.BUFF(3, OLDCNT).Value = FNAME
                                         窓1.BUFF(12, OLDCNT).Value = W4 & "\" & WFBASE & ".ctg"
                                         窓1.BUFF(8, OLDCNT).Value = 0
+                                        窓1.INSEL -= 1
                                         窓1.BUFF(17, OLDCNT).Value = 窓1.BUFF(16, OLDCNT).Value
                                         窓1.画像表示(0)
                                     End If
@@ -1532,6 +1533,7 @@ err_catch:
                                         窓2.BUFF(3, OLDCNT).Value = FNAME
                                         窓2.BUFF(12, OLDCNT).Value = W4 & "\" & WFBASE & ".ctg"
                                         窓2.BUFF(8, OLDCNT).Value = 0
+                                        窓2.INSEL -= 1
                                         窓2.BUFF(17, OLDCNT).Value = 窓2.BUFF(16, OLDCNT).Value
                                         窓2.画像表示(0)
                                     End If

@@ -153,6 +153,7 @@ Public Class MAIN
         RP3 = 1
         RP4 = 1
         RP5 = 1
+        RP0 = RP1 + RP2 + RP3 + RP4 + RP5
 
         If PRGMODE < 2 Then
             Button5.Enabled = False

@@ -669,6 +669,9 @@ Partial Public Class 窓2
             BUFF(15, I).Value = Microsoft.VisualBasic.Right("00000" & ISIZE, 5)
         Next
         SORT_EXE(13, 1)
+        ' Its sort on C15 is labelled SPCode順 (13) by BUFF_Sorted; this one is XYsize順.
+        並FLG = 8
+        順列表示(1)
     End Sub
 
     Public Sub EX_SORT13()

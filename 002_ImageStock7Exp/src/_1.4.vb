@@ -635,6 +635,9 @@ Partial Public Class 窓1
             BUFF(15, I).Value = VB.Right("00000" + CStr(比), 5) '縦横比
         Next I
         SORT_EXE(13, 1) '縦横比
+        ' Its sort on C15 is labelled SPCode順 (13) by BUFF_Sorted; this one is XYsize順.
+        並FLG = 8
+        順列表示(1)
     End Sub
 
 

@@ -107,7 +107,9 @@ Partial Public Class 窓1
             ' SELNA is 1-based, so the row is Int((SELNA - 1) / WDBIC): with 4 per row, picture 4
             ' is row 0 and picture 5 is row 1.
             SELNC(窓NO) = Int((SELNA(窓NO) - 1) / WDBIC(窓NO))
-            BUFF_INPPIC(SELNC(窓NO), SELNA(窓NO))
+            ' A double-click let in by 処理中表示's DoEvents has cleared MSBTN and may have opened
+            ' another folder: then this release selects nothing.
+            If MSBTN = 1 Then BUFF_INPPIC(SELNC(窓NO), SELNA(窓NO))
             処理中消去()
             Exit Do
         Loop
@@ -121,6 +123,10 @@ Partial Public Class 窓1
         Dim ULPTH As String
         Dim hDir As String, LKDR As String, dt As String
         Dim C01 As Integer, C02 As Integer, PICNO As Integer
+        ' Under Mono the double-click comes at the second press, so its release would still
+        ' select, on the folder the link opened; it is cleared here as well as at the end.
+        MSBTN = 0
+        MSMF = 0
         PICNM = CType(sender, PictureBox).Name
         SELNA(窓NO) = Val(Microsoft.VisualBasic.Right(PICNM, Len(PICNM) - 3))
         SELNC(窓NO) = Int((SELNA(窓NO) - 1) / WDBIC(窓NO))

@@ -273,6 +273,7 @@ Partial Public Class 窓2
                 BUFF(3, i).Value = w6 & w5
                 BUFF(12, i).Value = If(Dir(wa0 & "\ISVCatalog", FileAttribute.Directory) = "ISVCatalog", "\ISVCatalog", WORKDIR(窓NO)) & "\" & w6 & ".ctg"
                 BUFF(8, i).Value = 0
+                INSEL -= 1
 
                 For j = 0 To 17
                     BUFF(j, i).Style.BackColor = Color.White
@@ -592,6 +593,7 @@ LOOP6:
                 End If
                 ' The selection flag is cleared per row once its files are replaced.
                 BUFF(8, i).Value = 0
+                INSEL -= 1
             End If
         Next
 

@@ -54,7 +54,9 @@ Partial Public Class 窓2
                     ' Int floors, so with WDBIC = 5 thumbnails 1 to 5 map to row 0 and 7 maps to
                     ' Int(6/5) = 1; a number of 0 gives -1.
                     SELNC(窓NO) = Int((SELNA(窓NO) - 1) / WDBIC(窓NO))
-                    BUFF_INPPIC(SELNC(窓NO), SELNA(窓NO))
+                    ' A double-click let in by 処理中表示's DoEvents has cleared MSBTN and may have
+                    ' opened another folder: then this release selects nothing.
+                    If MSBTN = 1 Then BUFF_INPPIC(SELNC(窓NO), SELNA(窓NO))
                     処理中消去()
                 Case MSBTN = 2
             End Select
@@ -69,6 +71,10 @@ Partial Public Class 窓2
         Dim W1 As String
         Dim B1 As Integer
         Dim B2 As String
+        ' Under Mono the double-click comes at the second press, so its release would still
+        ' select, on the folder the link opened; it is cleared here as well as at the end.
+        MSBTN = 0
+        MSMF = 0
         W1 = CType(sender, PictureBox).Name
         SELNA(窓NO) = Val(Strings.Right(W1, Len(W1) - 3))
         SELNC(窓NO) = Int((SELNA(窓NO) - 1) / WDBIC(窓NO))
