@@ -764,6 +764,25 @@ Public Class Pane1Tests
     End Sub
 
     <Fact>
+    Public Sub Pane2OnTheSameFolderLeavesThisPanesThumbnails()
+        ShowImages()
+        Dim W2 = Pane2On(D)
+        ' 窓2's clear is copied into 窓1 (same folder); then 窓2 opens another, emptying 窓2WORK.
+        CallMember(W2, "選択解除ToolStripMenuItem_Click", W2, EventArgs.Empty)
+        Dim o = TempDir()
+        MakeImage(IO.Path.Combine(o, "o.jpg"), 20, 20, Color.Red)
+        W2.TC.SelectedIndex = 0
+        W2.DirListBox1.Path = o
+        W2.TC.SelectedIndex = 1
+        Pump(300)
+        W2.Close()
+        ClickImage(1)
+        Assert.True(IO.File.Exists(Row("a.jpg").Cells("C12").Value))
+        Assert.Empty(Said)
+        NoFaults()
+    End Sub
+
+    <Fact>
     Public Sub DragOntoAPictureMovesTheSelectionThere()
         ShowImages()
         ClickImage(3)

@@ -113,6 +113,8 @@ Partial Public Class 窓1
                 窓2.BUFF.Item(i, h).Style.BackColor = BUFF.Item(i, h).Style.BackColor
                 i = i + 1
             Loop Until i > 17
+            ' A plain folder's thumbnail (12) in this window's work folder is 窓2's in its own.
+            窓2.BUFF.Item(12, h).Value = Replace(BUFF.Item(12, h).Value, WORKDIR(1), WORKDIR(2))
         Next
         IMGCNT = BUFF.Rows.Count
         窓2.IMGCNT = IMGCNT               '並び順復帰するとき必要

@@ -150,6 +150,8 @@ Partial Public Class 窓2
                 '背景色
                 窓1.BUFF(IX, J).Style.BackColor = Me.BUFF(IX, J).Style.BackColor
             Next IX
+            ' A plain folder's thumbnail (12) in this window's work folder is 窓1's in its own.
+            窓1.BUFF(12, J).Value = Replace(Me.BUFF(12, J).Value, WORKDIR(2), WORKDIR(1))
         Next J
         IMGCNT = Me.BUFF.Rows.Count
         窓1.IMGCNT = IMGCNT
