@@ -577,9 +577,16 @@ Public Class Pane1Tests
         CallMember(W, "VSBSW1_Click", W.VSBSW1, EventArgs.Empty)
         Pump(100)
         Assert.Equal("001.jpg", W.TXNA(1).Text)
-        ' The wheel turned towards the user.
-        CallMember(W, "PBASE_MouseWheel", W.PBASE, New MouseEventArgs(MouseButtons.None, 0, 0, 0, -120))
-        Pump(100)
+        ' A user's wheel turned towards them over a thumbnail (which the hover gave the focus), the
+        ' window given the input focus as a window manager does (Mono sends the wheel to the focus).
+        Dim a = W.PIC(2).PointToScreen(New Point(5, 5))
+        Dim user = Process.Start("xdotool", $"windowfocus {W.Handle} mousemove {a.X} {a.Y} sleep 0.3 mousemove {a.X + 2} {a.Y + 2} sleep 1 click 5")
+        Do Until user.HasExited
+            Pump(50)
+        Loop
+        Pump(300)
+        ' One notch, one step of half a page: PBASE's handler runs once (Mono passes the wheel on).
+        Assert.Equal(CInt(1 + FieldOf(W, "PNLYC") / 2), W.VSB.Value)
         Assert.NotEqual("001.jpg", W.TXNA(1).Text)
         NoFaults()
     End Sub
