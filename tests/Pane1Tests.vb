@@ -743,7 +743,7 @@ Public Class Pane1Tests
     End Sub
 
     <Fact>
-    Public Sub DragOutOfThePaneHandsTheSelectionToPane2()
+    Public Sub DragOutOfThePaneMovesTheSelectionToPane2AndCopiesWithShift()
         ShowImages()
         ClickImage(2)
         Dim o = TempDir()
@@ -755,18 +755,26 @@ Public Class Pane1Tests
         W2.Activate()
         W.Activate()
         Pump(300)
-        Dim a = W.PIC(2).PointToScreen(New Point(5, 5))
         Dim b = W2.PBASE.PointToScreen(New Point(W2.PBASE.Width - 60, W2.PBASE.Height - 60))
-        Dim user = Process.Start("xdotool", $"mousemove {a.X} {a.Y} sleep 0.2 mousedown 1 sleep 0.2 mousemove {a.X + 20} {a.Y + 20} sleep 0.2 mousemove {a.X + 80} {a.Y + 80} sleep 0.3 mousemove {b.X} {b.Y} sleep 0.3 mousemove {b.X + 5} {b.Y + 5} sleep 0.3 mouseup 1")
-        Do Until user.HasExited
-            Pump(100)
-        Loop
-        Pump(1000)
-        W2.Close()
+        Dim drag = Sub(n As Integer, key As String)
+                       Dim a = W.PIC(n).PointToScreen(New Point(5, 5))
+                       Dim user = Process.Start("xdotool", $"mousemove {a.X} {a.Y} sleep 0.2 {key} mousedown 1 sleep 0.2 mousemove {a.X + 20} {a.Y + 20} sleep 0.2 mousemove {a.X + 80} {a.Y + 80} sleep 0.3 mousemove {b.X} {b.Y} sleep 0.3 mousemove {b.X + 5} {b.Y + 5} sleep 0.3 mouseup 1 {key.Replace("down", "up")}")
+                       Do Until user.HasExited
+                           Pump(100)
+                       Loop
+                       Pump(1000)
+                   End Sub
+        drag(2, "")
         ' Without Shift the files move.
         Assert.True(IO.File.Exists(IO.Path.Combine(o, "b.jpg")))
         Assert.False(IO.File.Exists(P("b.jpg")))
         Assert.Equal("a.jpg:0 c.bmp:0", Rows())
+        ' With Shift held (which Mono's drag events do not carry in KeyState) they are copied.
+        ClickImage(1)
+        drag(1, "keydown shift")
+        W2.Close()
+        Assert.True(IO.File.Exists(IO.Path.Combine(o, "a.jpg")))
+        Assert.True(IO.File.Exists(P("a.jpg")))
         NoFaults()
     End Sub
 

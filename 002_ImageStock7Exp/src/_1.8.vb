@@ -12,15 +12,20 @@ Partial Public Class 窓1
 
         ' KeyState bits are 1 for the left button, 4 for Shift and 8 for Ctrl. The tests run in
         ' order and later ones win, so left+Shift gives 2 and left+Shift+Ctrl gives 3.
-        If (e.KeyState And 8) = 8 Then
+        ' Mono's drag events carry KeyState 0: the keys held are taken from ModifierKeys as well
+        ' (Shift as 4 with the left button 1, Ctrl as 8).
+        Dim KS As Integer = e.KeyState
+        If (Control.ModifierKeys And Keys.Shift) = Keys.Shift Then KS = KS Or 5
+        If (Control.ModifierKeys And Keys.Control) = Keys.Control Then KS = KS Or 8
+        If (KS And 8) = 8 Then
             DRGKEY = 1
         End If
 
-        If (e.KeyState And 5) = 5 Then
+        If (KS And 5) = 5 Then
             DRGKEY = 2
         End If
 
-        If (e.KeyState And 13) = 13 Then
+        If (KS And 13) = 13 Then
             DRGKEY = 3
         End If
 
@@ -114,6 +119,12 @@ Partial Public Class 窓1
 
             End Select
 
+            ' A source that does not allow the effect chosen but allows Copy (another program) gets a
+            ' copy instead of a refusal.
+            If (e.AllowedEffect And e.Effect) <> e.Effect And (e.AllowedEffect And DragDropEffects.Copy) = DragDropEffects.Copy Then
+                e.Effect = DragDropEffects.Copy
+                MDCOPY = 1
+            End If
         End If
     End Sub
 

@@ -386,15 +386,21 @@ Partial Public Class 窓2
     ' 図１の PictureBox1 にファイルのドラッグが入ってきた時
     Private Sub PIC_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
         MDCOPY = 0
-        If (e.KeyState And 8) = 8 Then
+        DRGKEY = 0
+        ' Mono's drag events carry KeyState 0: the keys held are taken from ModifierKeys as well
+        ' (Shift as 4 with the left button 1, Ctrl as 8).
+        Dim KS As Integer = e.KeyState
+        If (Control.ModifierKeys And Keys.Shift) = Keys.Shift Then KS = KS Or 5
+        If (Control.ModifierKeys And Keys.Control) = Keys.Control Then KS = KS Or 8
+        If (KS And 8) = 8 Then
             DRGKEY = 1
         End If
         ' KeyState bits: 1 left button, 4 Shift, 8 Ctrl; 13 includes 5, so Ctrl+Shift+left ends at
         ' 3 because the later test wins.
-        If (e.KeyState And 5) = 5 Then
+        If (KS And 5) = 5 Then
             DRGKEY = 2
         End If
-        If (e.KeyState And 13) = 13 Then
+        If (KS And 13) = 13 Then
             DRGKEY = 3
         End If
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
@@ -507,6 +513,12 @@ Partial Public Class 窓2
                             ' NO USE
                     End Select
             End Select
+            ' A source that does not allow the effect chosen but allows Copy (another program) gets a
+            ' copy instead of a refusal.
+            If (e.AllowedEffect And e.Effect) <> e.Effect And (e.AllowedEffect And DragDropEffects.Copy) = DragDropEffects.Copy Then
+                e.Effect = DragDropEffects.Copy
+                MDCOPY = 1
+            End If
         End If
     End Sub
 
