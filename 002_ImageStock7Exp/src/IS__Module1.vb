@@ -2770,5 +2770,25 @@ err_catch:
     Public Sub DBCLOSE_LIST()
     End Sub
 
+    ''' <summary>
+    ''' The key state of a drag event. Mono's drag events carry KeyState 0, so the keys held are
+    ''' taken from ModifierKeys as well: Shift as 4 with the left button 1, Ctrl as 8.
+    ''' </summary>
+    Public Function DRAGKEYSTATE(ByVal e As DragEventArgs) As Integer
+        DRAGKEYSTATE = e.KeyState
+        If (Control.ModifierKeys And Keys.Shift) = Keys.Shift Then DRAGKEYSTATE = DRAGKEYSTATE Or 5
+        If (Control.ModifierKeys And Keys.Control) = Keys.Control Then DRAGKEYSTATE = DRAGKEYSTATE Or 8
+    End Function
+
+    ''' <summary>
+    ''' A drag source that does not allow the effect chosen but allows Copy (another program) gets
+    ''' a copy (MDCOPY 1) instead of a refusal.
+    ''' </summary>
+    Public Sub DRAGCOPYSET(ByVal e As DragEventArgs)
+        If (e.AllowedEffect And e.Effect) <> e.Effect And (e.AllowedEffect And DragDropEffects.Copy) = DragDropEffects.Copy Then
+            e.Effect = DragDropEffects.Copy
+            MDCOPY = 1
+        End If
+    End Sub
 
 End Module

@@ -409,11 +409,7 @@ Partial Public Class 窓1
         DRGKEY = 0
         ' KeyState bits are 1 for the left button, 4 for Shift and 8 for Ctrl, so 5 is left+Shift
         ' and 13 is left+Shift+Ctrl. Later tests override earlier ones.
-        ' Mono's drag events carry KeyState 0: the keys held are taken from ModifierKeys as well
-        ' (Shift as 4 with the left button 1, Ctrl as 8).
-        Dim KS As Integer = e.KeyState
-        If (Control.ModifierKeys And Keys.Shift) = Keys.Shift Then KS = KS Or 5
-        If (Control.ModifierKeys And Keys.Control) = Keys.Control Then KS = KS Or 8
+        Dim KS As Integer = DRAGKEYSTATE(e)
         If (KS And 8) = 8 Then
             DRGKEY = 1
         End If
@@ -504,12 +500,7 @@ Partial Public Class 窓1
                             e.Effect = DragDropEffects.None
                     End Select
             End Select
-            ' A source that does not allow the effect chosen but allows Copy (another program) gets a
-            ' copy instead of a refusal.
-            If (e.AllowedEffect And e.Effect) <> e.Effect And (e.AllowedEffect And DragDropEffects.Copy) = DragDropEffects.Copy Then
-                e.Effect = DragDropEffects.Copy
-                MDCOPY = 1
-            End If
+            DRAGCOPYSET(e)
         End If
     End Sub
     Private Sub PIC_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) 'DRAG ドロップ
