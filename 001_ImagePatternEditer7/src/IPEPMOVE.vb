@@ -10,6 +10,7 @@ Partial Public Class IPEPMOVE
     ''' data.
     ''' </summary>
     Public MSCXOLD, MSCYOLD As Integer
+    Private DRGSELF As Boolean
 
     '/////////////////////////////////////////////////////
     '   フォームロード処理                              /
@@ -76,7 +77,7 @@ Partial Public Class IPEPMOVE
         MSY = Cursor.Position.Y - Me.Location.Y - 88
         MSCXOLD = e.ColumnIndex
         MSCYOLD = e.RowIndex
-        MSMF = 1
+        If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then MSMF = 1 Else MSMF = 0
     End Sub
 
     Private Sub DGV2_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DGV2.MouseUp
@@ -101,7 +102,12 @@ Partial Public Class IPEPMOVE
                         Dim obj As String
                         Dim dde As DragDropEffects
                         obj = CStr(DGV2.Item(MSCXOLD, MSCYOLD).Value)
-                        dde = dgv.DoDragDrop(obj, DragDropEffects.Scroll Or DragDropEffects.Link Or DragDropEffects.Copy Or DragDropEffects.Move)
+                        DRGSELF = True
+                        Try
+                            dde = dgv.DoDragDrop(obj, DragDropEffects.Scroll Or DragDropEffects.Link Or DragDropEffects.Copy Or DragDropEffects.Move)
+                        Finally
+                            DRGSELF = False
+                        End Try
                     End If
                     ' DoDragDrop returns after the drop ends; clearing the state here stops the
                     ' next move from starting another drag.
@@ -112,7 +118,9 @@ Partial Public Class IPEPMOVE
 
     Private Sub DGV2_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles DGV2.DragEnter
         ' The effect follows the keys held at mouse down, not at drop.
-        If DRGKEY = 0 Then
+        If Not DRGSELF Then
+            e.Effect = DragDropEffects.None
+        ElseIf DRGKEY = 0 Then
             e.Effect = DragDropEffects.Move
         Else
             e.Effect = DragDropEffects.Copy
