@@ -164,7 +164,7 @@ Public Class 設定
                     Case 2
                         fn = EXTBUF & "\" & FNAME
                         ' A file or a folder already named FNAME counts as existing.
-                        If Dir(fn, FileAttribute.Directory) = FNAME Then
+                        If StrComp(Dir(fn, FileAttribute.Directory), FNAME, CompareMethod.Text) = 0 Then
                             MsgBox("フォルダ[" & FNAME & "]が既に存在します。再入力して下さい。")
                             FMODE = 0
                         Else
