@@ -173,7 +173,7 @@ Partial Public Class 窓1
                 On Error GoTo JIKKOU2
                 Kill(path2 & "\" & fname2 & sName)
                 'Catalogファイルの消去(COPY/KILL)
-                If Dir(path1 & "\ISVCatalog\" & fname2 & ".ctg", 0) = fname2 & ".ctg" Then
+                If Dir(path2 & "\ISVCatalog\" & fname2 & ".ctg", 0) = fname2 & ".ctg" Then
                     On Error GoTo JIKKOU3
                     FileCopy(path2 & "\ISVCatalog\" & fname2 & ".ctg", path1 & "\ISVCatalog\" & fname1 & ".ctg")
                     On Error GoTo JIKKOU4
@@ -199,6 +199,7 @@ Partial Public Class 窓1
                 連番入力.TextBox2.Text = Microsoft.VisualBasic.Right("0000000000" & CStr(No), keta)
             End If
         Next i
+JIKKOUEND:
         PROCBAR.Visible = False
         FileListBox1.Refresh()
         DirModeCHK(1, 0, PDIR(窓NO))
@@ -215,15 +216,15 @@ Partial Public Class 窓1
 JIKKOU1:
         If kensuu < 100 Then
             kensuu += 1
-            Exit Sub
+            Resume
         End If
         MsgBox("[連番変更ERR1]ERR")
         kensuu = 0
-        Resume Next
+        Resume JIKKOUEND
 JIKKOU2:
         If kensuu < 100 Then
             kensuu += 1
-            Exit Sub
+            Resume
         End If
         MsgBox("[連番変更ERR2]ERR")
         kensuu = 0
@@ -231,7 +232,7 @@ JIKKOU2:
 JIKKOU3:
         If kensuu < 100 Then
             kensuu += 1
-            Exit Sub
+            Resume
         End If
         MsgBox("[連番変更ERR3]ERR")
         kensuu = 0
@@ -239,7 +240,7 @@ JIKKOU3:
 JIKKOU4:
         If kensuu < 100 Then
             kensuu += 1
-            Exit Sub
+            Resume
         End If
         MsgBox("[連番変更ERR4]ERR")
         kensuu = 0
@@ -247,7 +248,7 @@ JIKKOU4:
 JIKKOU5:
         If kensuu < 100 Then
             kensuu += 1
-            Exit Sub
+            Resume
         End If
         MsgBox("[連番変更ERR5]ERR")
         kensuu = 0
@@ -255,7 +256,7 @@ JIKKOU5:
 JIKKOU6:
         If kensuu < 100 Then
             kensuu += 1
-            Exit Sub
+            Resume
         End If
         MsgBox("[連番変更ERR6]ERR")
         kensuu = 0
@@ -390,9 +391,11 @@ JIKKOU7:
                 Catalog.PIC1.Image.Save(Replace(WORKDIR(窓NO) & "\" & jibun, "\", IO.Path.DirectorySeparatorChar)) '拡大画作成
                 ' Time, size, dimensions and codes are reread because a rotated file differs.
                 ' Columns 5, 6, 7, 9, 10 and 11 are what the block and duplicate matching compare.
-                Fkey = System.IO.File.GetLastWriteTime(fname2 & "\" & FNAME)
+                Dim srcPath As String = fname2 & "\" & FNAME
+                If MD > 0 Then srcPath = WORKDIR(窓NO) & "\" & FNAME
+                Fkey = System.IO.File.GetLastWriteTime(srcPath)
                 BUFF(4, i).Value = Fkey
-                dinfo = New System.IO.FileInfo(fname2 & "\" & FNAME)
+                dinfo = New System.IO.FileInfo(srcPath)
                 size = dinfo.Length
                 FMSZ = Int(size)
                 BUFF(5, i).Value = FMSZ
