@@ -150,7 +150,7 @@ Partial Public Class 窓1
         If WOPENF(2) = 1 Then
             WOPENF(窓NO) = 0
             窓2.SBTNS.Visible = True
-            ISMAINF = 1
+            ISMAINF = 2
 
             窓2.SBTNPNL表示()
         Else
