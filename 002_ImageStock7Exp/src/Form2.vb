@@ -565,6 +565,7 @@ L0:
         VALBK = VALBK + PNLYC
         ' Paging down stops at the last full page start.
         If VALBK > (TROWC - PNLYC + 1) Then VALBK = TROWC - PNLYC + 1
+        If VALBK < 1 Then VALBK = 1
         VSBSF = 0
         VSBCF = 3
         VSB.Value = VALBK
