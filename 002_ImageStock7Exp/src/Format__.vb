@@ -65,6 +65,7 @@ Public Class Format入替
         DGV.Select()
     End Sub
     Private Sub DGV_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGV.CellClick
+        If e.RowIndex < 0 Then Exit Sub
         FSEL = e.RowIndex
         Call SELECTNO()
     End Sub
