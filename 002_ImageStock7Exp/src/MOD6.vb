@@ -316,6 +316,8 @@ Partial Public Class 窓2
                     TMP = Catalog.IMGSAVE()
                     If TMP = 1 Then
                         IMGCNT += 1
+                    Else
+                        BUFF.Rows.RemoveAt(IMGCNT)
                     End If
 
                 End If
