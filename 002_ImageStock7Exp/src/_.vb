@@ -98,11 +98,16 @@ Partial Public Class 窓1
         ' + 20, 0).
         Dim j As Integer = 窓2.並FLG
         Dim i, k As Integer
-        ' Window 2 gains rows when it has fewer; rows are never removed here.
+        ' Window 2 gains rows when it has fewer and loses its trailing rows when it has more.
         If BUFF.Rows.Count > 窓2.BUFF.Rows.Count Then
             k = BUFF.Rows.Count - 窓2.BUFF.Rows.Count
             For i = 1 To k
                 窓2.BUFF.Rows.Add()
+            Next
+        ElseIf BUFF.Rows.Count < 窓2.BUFF.Rows.Count Then
+            k = 窓2.BUFF.Rows.Count - BUFF.Rows.Count
+            For i = 1 To k
+                窓2.BUFF.Rows.RemoveAt(窓2.BUFF.Rows.Count - 1)
             Next
         End If
         ' Columns 0 through 17 are copied, values and back colours.
