@@ -420,7 +420,7 @@ Partial Public Class 窓1
                 WDBPDT(窓NO, WDBPC(窓NO), 5) = DBPDT((WISENO(窓NO) - 1) * 10 + BPNO + 1, 5)
                 WDBPDT(窓NO, WDBPC(窓NO), 6) = DBPDT((WISENO(窓NO) - 1) * 10 + BPNO + 1, 6)
                 WDBPC(窓NO) = WDBPC(窓NO) + 1
-                If WDBPDT(窓NO, BPNO, 2) = 1 Then
+                If WDBPDT(窓NO, WDBPC(窓NO) - 1, 2) = 1 Then
                     WDBIC(窓NO) = WDBIC(窓NO) + 1
                 End If
             End If
@@ -598,7 +598,9 @@ Partial Public Class 窓1
         ' PIC(401) holds the stretched NON.JPG image and is not positioned by the loops below.
         PIC(401).SizeMode = PictureBoxSizeMode.StretchImage
         fs = New System.IO.FileStream(PRGDIR & "\NON.JPG", System.IO.FileMode.Open, System.IO.FileAccess.Read)
-        PIC(401).Image = System.Drawing.Image.FromStream(fs)
+        Using IMG As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
+            PIC(401).Image = New System.Drawing.Bitmap(IMG)
+        End Using
 
         fs.Close()
         fs.Dispose()
