@@ -123,8 +123,8 @@ Partial Public Class 窓1
 
         宣言部 = 0
         For I = STADR To 400
-            ' Stops at the first box already hidden, so a visible box after it stays visible.
-            If TXSZ(I).Visible = False Then Exit For
+            ' A box already hidden is skipped, and the boxes after it are still hidden.
+            If TXSZ(I).Visible = False Then Continue For
             TXSZ(I).Visible = False
         Next
         Return 宣言部
@@ -309,6 +309,8 @@ Partial Public Class 窓1
                     ' was saved.
                     If DT1 = 1 Then
                         IMGCNT = IMGCNT + 1
+                    Else
+                        BUFF.Rows.RemoveAt(IMGCNT)
                     End If
                 End If
                 ' A load result of 2 stops the whole folder after this file.
