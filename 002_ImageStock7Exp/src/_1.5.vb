@@ -132,7 +132,7 @@ Partial Public Class 窓1
         Dim 情報値 As Integer
         Dim BLK無しSW As Integer
         情報値 = -1
-        BLK無しSW = 0
+        BLK無しSW = -1
         For i = 0 To BUFF.Rows.Count - 1
             If BUFF.Item("C08", i).Value > 0 Then
                 If 情報値 = -1 And BLK無しSW = -1 Then
@@ -279,6 +279,16 @@ Partial Public Class 窓1
                 BK14復帰(0, 0)
                 両窓BUFF連動()
                 DATA変更F = 1
+            Else
+                K = 0
+                For I = 0 To BUFF.Rows.Count - 1
+                    If K < BKBUFF.Rows.Count And BUFF.Item("C00", I).Value = 0 Then
+                        For J = 0 To 17
+                            BUFF.Item(J, I).Value = BKBUFF.Item(J, K).Value
+                        Next
+                        K = K + 1
+                    End If
+                Next I
             End If
         Else
             If BLKINF = 0 Then
