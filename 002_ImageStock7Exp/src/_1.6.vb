@@ -63,9 +63,9 @@ Partial Public Class 窓1
                     Next Ii
                     PICA(ADRXX).BackColor = COL2
                     ' Split the panel index into grid row and column for PNLXC panels per row;
-                    ' index 6 with PNLXC 4 gives row 1, column 2.
+                    ' index 6 with PNLXC 4 gives row 1, column 1.
                     ADRYY = Int((ADRXX - 1) / PNLXC)
-                    ADRXX = ADRXX - ADRYY * PNLXC
+                    ADRXX = ADRXX - 1 - ADRYY * PNLXC
                     BLKTBL.Item(ADRXX, ADRYY).Style.BackColor = Color.Pink
                     Ij = 0
                     ' Recount instead of trusting the increment, so INSEL ends equal to the number
@@ -84,7 +84,7 @@ Partial Public Class 窓1
                     Next Ii
                     PICA(ADRXX).BackColor = COL
                     ADRYY = Int((ADRXX - 1) / PNLXC)
-                    ADRXX = ADRXX - ADRYY * PNLXC
+                    ADRXX = ADRXX - 1 - ADRYY * PNLXC
                     BLKTBL.Item(ADRXX, ADRYY).Style.BackColor = Color.White
                     Ij = 0
                     ' Close the gap left by the removed number so selections stay numbered 1 to n;
@@ -135,7 +135,7 @@ Partial Public Class 窓1
                                         End If
                                     Next
                                     PICA(ADRYY - BADR1 + 1).BackColor = COL2
-                                    ' Same split, but the column here comes out one lower: index 6
+                                    ' Same split: index 6
                                     ' with PNLXC 4 gives row 1, column 1.
                                     ADRXY = Int((ADRYY - BADR1 + 1 - 1) / PNLXC)
                                     ADRXX = ADRYY - BADR1 - ADRXY * PNLXC
@@ -392,6 +392,7 @@ JUMP1:
         処理中消去()
         Exit Sub
 ERRHAND:
+        処理中消去()
         MsgBox("[フォルダ貼付]ERROR")
         MsgBox(Err.Number & " " & Err.Description)
         Exit Sub
@@ -638,7 +639,7 @@ Private Sub VSB_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs
         ' nested event does not reset it again.
         If Me.RESIZEF = 1 And VSBSF = 0 Then
             VSBSF = 1
-            VSB.Value = (Me.BBTBLBAK / Me.PNLXC) + 1
+            VSB.Value = Int(Me.BBTBLBAK / Me.PNLXC) + 1
             VSBSF = 0
         End If
         ' Button and wheel changes redraw here. With the button still held nothing happens and the
