@@ -66,7 +66,7 @@ Partial Public Class 窓1
         If (Control.ModifierKeys And Keys.Shift) = Keys.Shift Then
             DRGKEY = 2
         End If
-        If (Control.ModifierKeys And Keys.Clear) = Keys.Clear Then
+        If (Control.ModifierKeys And Keys.Alt) = Keys.Alt Then
             DRGKEY = 3
         End If
         ' Same offsets as PIC_MouseMove, so press and move positions are compared in one
@@ -331,7 +331,7 @@ Partial Public Class 窓1
         If (Control.ModifierKeys And Keys.Shift) = Keys.Shift Then
             DRGKEY = 2
         End If
-        If (Control.ModifierKeys And Keys.Clear) = Keys.Clear Then
+        If (Control.ModifierKeys And Keys.Alt) = Keys.Alt Then
             DRGKEY = 3
         End If
         MSX = System.Windows.Forms.Cursor.Position.X - Me.Location.X - 16
