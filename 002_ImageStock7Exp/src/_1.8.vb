@@ -388,6 +388,7 @@ Partial Public Class 窓1
         Dim FDT3 As String
         Dim PSNO As Integer
         Dim ICC As Integer
+        Dim CPERR As Integer
 
         On Error GoTo ERR1
 
@@ -428,6 +429,7 @@ Partial Public Class 窓1
 
             On Error GoTo ERR2
 
+            CPERR = 0
             FileCopy(FDT(BKBUFFC), PDIR(窓NO) & "\" & FNAME)
 
             On Error GoTo ERR1
@@ -474,7 +476,7 @@ Partial Public Class 窓1
             On Error GoTo ERR3
 
             ' 0 means move, so the source is deleted only after its row has been filled.
-            If WMDCOPY = 0 Then
+            If WMDCOPY = 0 And CPERR = 0 Then
                 Kill(FDT(BKBUFFC))
             End If
 
@@ -530,7 +532,7 @@ Partial Public Class 窓1
                     Text = FDT2
 
                     If FNAME = "003 (2).jpg" Then
-                        Stop
+                        If System.Diagnostics.Debugger.IsAttached Then Stop
                     End If
 
                     If PSNO > 0 Then
@@ -642,6 +644,7 @@ ERR1:
 ERR2:
         MsgBox("[PDTtoBKBUF]ファイルCOPYERR")
         MsgBox(Err.Number & " " & Err.Description)
+        CPERR = 1
         Resume Next
 ERR3:
         MsgBox("[PDTtoBKBUF]ファイル削除ERR")
