@@ -27,6 +27,7 @@ Partial Public Class 窓1
         Dim HH As Integer
         Dim I As Integer
         Dim P As Integer
+        Dim CPERR As Integer
 
         ' A CNT of 0 or less moves nothing.
         For NRCNT = 0 To CNT - 1
@@ -114,6 +115,7 @@ Partial Public Class 窓1
                 EXT = Strings.Right(FNAME, 4)
                 FROIMGPATH0 = Strings.Left(FROTNAME, Len(FROTNAME) - 4)    'TOIMGPATH' + FNAME
 
+                CPERR = 0
                 On Error GoTo ERR2
                 FileCopy(FROIMGPATH & "\" & FROTNAME, FDIR & "\" & FNAME)    'DIR & FNAME 
                 On Error GoTo ERR3
@@ -139,9 +141,9 @@ Partial Public Class 窓1
 
                     BKBUFF.Item(13, BKBUFFC).Value = FROCTG
                 End If
-                ' Only a plain drop removes the source image and its catalog file, and only after
-                ' both copies have been attempted.
-                If MODE = 0 Then
+                ' Only a plain drop removes the source image and its catalog file, and only when
+                ' the image copy succeeded.
+                If MODE = 0 And CPERR = 0 Then
                     Kill(FROIMGPATH & "\" & FROTNAME)
                     Kill(FROIMGPATH & "\ISVCatalog\" & FROIMGPATH0 & ".ctg")
                 End If
@@ -158,6 +160,7 @@ ERR1:
         Resume Next
 
 ERR2:
+        CPERR = 1
         MsgBox("[自SELtoBKBUF]ImageCOPYERR")
         MsgBox(Err.Number & " " & Err.Description)
         Resume Next
@@ -476,8 +479,8 @@ ERR2:
         Dim FiSize As Long
         Dim JST As Integer
         Dim JDIR As String
-        ' CATBUSY stays 1 while files are being registered. The early Exit Sub below leaves it at
-        ' 1.
+        ' CATBUSY stays 1 while files are being registered. The early Exit Sub below resets it to
+        ' 0.
         CATBUSY = 1
         Catalog.Show()               'SERVER登録-GATALOG
         Catalog.BringToFront()
@@ -523,6 +526,8 @@ ERR2:
                     X = Catalog.IMGSAVE2()
                 Else
                     MsgBox("[DROPEX2:NEWINO]ERROR NEW IMAGE NO=0 Image.isdが壊れています。設定MENUにて修正を行って下さい。")
+                    CATALOG_CLOSE()
+                    CATBUSY = 0
                     Exit Sub
                 End If
             End If
