@@ -217,6 +217,14 @@ Partial Public Class 窓2
                     ctgFN = NEWFNAME(FDIR, (SSFLE & ".ctg"))
                     FDIR = FDIR & "\" & ctgFN
                 End If
+                ' The image name that follows from ctgFN must also be free in the target folder.
+                Do While Dir(ListBox4.Items.Item(BKBUFF.Item(16, I).Value) & "\" & Strings.Left(ctgFN, Len(ctgFN) - 4) & Strings.Right(OLDFNAME, 4), FileAttribute.Normal) <> ""
+                    NEWIMGNAME = NEWFNAME(ListBox4.Items.Item(BKBUFF.Item(16, I).Value), Strings.Left(ctgFN, Len(ctgFN) - 4) & Strings.Right(OLDFNAME, 4))
+                    ctgFN = Strings.Left(NEWIMGNAME, Len(NEWIMGNAME) - 4) & ".ctg"
+                    FDIR = ListBox4.Items.Item(BKBUFF.Item(16, I).Value) & "\ISVCatalog"
+                    If Dir(FDIR & "\" & ctgFN, FileAttribute.Normal) <> "" Then ctgFN = NEWFNAME(FDIR, ctgFN)
+                    FDIR = FDIR & "\" & ctgFN
+                Loop
 
 
                 ' A move is a copy followed by a delete, and the source is removed only after the
