@@ -254,7 +254,7 @@ Partial Public Class 窓2
                 On Error GoTo LOOP1
                 Kill(wa1 & "\" & w4 & w5)
 
-                If Dir(wa0 & "\ISVCatalog\" & w4 & ".ctg", FileAttribute.Normal) = w4 & ".ctg" Then
+                If Dir(wa1 & "\ISVCatalog\" & w4 & ".ctg", FileAttribute.Normal) = w4 & ".ctg" Then
                     On Error GoTo LOOP2
                     FileCopy(wa1 & "\ISVCatalog\" & w4 & ".ctg", wa0 & "\ISVCatalog\" & w6 & ".ctg")
                     On Error GoTo LOOP3
