@@ -341,7 +341,7 @@ Partial Public Class 窓2
                 WDBPDT(窓NO, WDBPC(窓NO), 5) = DBPDT((WISENO(窓NO) - 1) * 10 + PNO + 1, 5)
                 WDBPDT(窓NO, WDBPC(窓NO), 6) = DBPDT((WISENO(窓NO) - 1) * 10 + PNO + 1, 6)
                 WDBPC(窓NO) += 1
-                If WDBPDT(窓NO, PNO, 2) = 1 Then
+                If WDBPDT(窓NO, WDBPC(窓NO) - 1, 2) = 1 Then
                     WDBIC(窓NO) += 1
                 End If
             End If
@@ -505,7 +505,9 @@ Partial Public Class 窓2
         PIC(401).SizeMode = PictureBoxSizeMode.StretchImage
         ' Opening fails if NON.JPG is not in PRGDIR.
         Dim fs As New FileStream(PRGDIR & "\NON.JPG", FileMode.Open, FileAccess.Read)
-        PIC(401).Image = Image.FromStream(fs)
+        Using img As Image = Image.FromStream(fs)
+            PIC(401).Image = New Bitmap(img)
+        End Using
         fs.Close()   '一応後始末
         fs.Dispose() '後始末
 
