@@ -216,6 +216,7 @@ Partial Public Class 窓2
         Dim W5 As Integer
 
         Dim G1 As System.Drawing.Graphics
+        Dim OLDIMG As System.Drawing.Image
         Dim D1 As System.Drawing.Rectangle
         Dim D2 As System.Drawing.Rectangle
 
@@ -350,8 +351,8 @@ Partial Public Class 窓2
 
                                 SURI = 0
 
-                                Me.PIC(PICC).Visible = False
-                                Me.PIC(PICC).BringToFront()
+                                Me.PIC((K - 1) * WDBIC(窓NO) + N).Visible = False
+                                Me.PIC((K - 1) * WDBIC(窓NO) + N).BringToFront()
 
                                 IP = M + N - 1
                                 PICD = (K - 1) * WDBIC(窓NO) + N
@@ -474,7 +475,11 @@ NEXTIMG:
                                         ' The bitmap has the full slot size and the whole picture
                                         ' is stretched into it. StretchImage on the fitted control
                                         ' restores the aspect ratio.
+                                        OLDIMG = PIC(PICD).Image
                                         PIC(PICD).Image = New Bitmap(W3, W4)
+                                        If Not OLDIMG Is Nothing AndAlso Not OLDIMG Is PIC(401).Image Then
+                                            OLDIMG.Dispose()
+                                        End If
 
                                         G1 = System.Drawing.Graphics.FromImage(Me.PIC(PICD).Image)
 
@@ -643,6 +648,7 @@ NEXTIMG:
         Exit Sub
 
 ErrHND:
+        If Not FS1 Is Nothing Then FS1.Close()
         MsgBox("[画像表示]ERR ISBの再読み込みを行って下さい。")
         MsgBox(Err.Number & " " & Err.Description)
 ErrHNDEXIT:
@@ -810,7 +816,7 @@ ErrHNDEXIT:
                             ' At the first column the previous BBTBL row is checked instead of a
                             ' left neighbour, so a group that wraps onto a new grid row stays open
                             ' at the edge.
-                            If I = 1 And M1 > 1 Then
+                            If I = 1 And M1 > 0 Then
                                 If Val(BBTBL("T01", M1 - 1).Value) = ALD And BK = 0 Then
                                     W1 = Me.PICB(K).Left
                                     W3 = W3 + 2
