@@ -138,7 +138,7 @@ L10:
         INSELCHK = 0
         BNO = -1
         SNO = 0
-        ERF = 0
+        ERF = -1
 
         For U = 0 To BUFF.Rows.Count - 1
             If BUFF("C08", U).Value > 0 Then
@@ -274,6 +274,20 @@ L10:
                 BK14復帰(0, 0) 'Call
                 両窓BUFF連動()
                 DATA変更F = 1
+            Else
+                BUFF前詰()
+                For ICT = 0 To BUFF.Rows.Count - 1
+                    If BUFF("C00", ICT).Value = 0 Then
+                        Exit For
+                    End If
+                Next
+                For U = 0 To BKBUFF.Rows.Count - 1
+                    For O1 = 0 To 17
+                        BUFF(O1, ICT).Value = BKBUFF(O1, U).Value
+                    Next
+                    ICT = ICT + 1
+                Next
+                BUFF.Sort(BUFF.Columns("C00"), System.ComponentModel.ListSortDirection.Ascending)
             End If
         ElseIf BLKINF = 0 Then
             MsgBox("BLK選択が無効です。BLK選択を有効にして下さい。")
