@@ -24,7 +24,7 @@ Partial Public Class 窓2
             'Shiftキーが押されているか調べる
             DRGKEY = 2
         End If
-        If (Control.ModifierKeys And Keys.Clear) = Keys.Clear Then
+        If (Control.ModifierKeys And Keys.Alt) = Keys.Alt Then
             'Alt?????????????????????????????
             DRGKEY = 3
         End If
@@ -300,7 +300,7 @@ Partial Public Class 窓2
             'Shiftキーが押されているか調べる
             DRGKEY = 2
         End If
-        If (Control.ModifierKeys And Keys.Clear) = Keys.Clear Then
+        If (Control.ModifierKeys And Keys.Alt) = Keys.Alt Then
             'Alt?????????????????????????????
             DRGKEY = 3
         End If
