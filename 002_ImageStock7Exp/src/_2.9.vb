@@ -139,6 +139,10 @@ Partial Public Class 窓2
                 窓1.BUFF.Rows.Add()
             Next J
         Else
+            'もともとのbuff行数が多い場合、余分な行を削除
+            Do While 窓1.BUFF.Rows.Count > Me.BUFF.Rows.Count
+                窓1.BUFF.Rows.RemoveAt(窓1.BUFF.Rows.Count - 1)
+            Loop
         End If
 
 
