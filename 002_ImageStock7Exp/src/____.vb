@@ -227,7 +227,7 @@ Public Class 情報表示
             ' ERR0.
             On Error GoTo ERR1
             Dim FS As New System.IO.FileStream(BUFL, IO.FileMode.Open, IO.FileAccess.Read)
-            PIC0.Image = System.Drawing.Image.FromStream(FS)
+            PIC0.Image = LoadImageCopy(FS)
             PIC0.Size = PIC0.Image.Size ' IMGDSP takes the image size from PIC0 (Mono sizes AutoSize late)
             Select Case WNO
                 Case 1
@@ -294,9 +294,16 @@ ERR1:
         ' one, so the text fields are still filled.
         BUFL = PRGDIR & "\NON.JPG"
         Dim FSN As New System.IO.FileStream(BUFL, IO.FileMode.Open, IO.FileAccess.Read)
-        PIC0.Image = System.Drawing.Image.FromStream(FSN)
+        PIC0.Image = LoadImageCopy(FSN)
+        FSN.Close()
         Resume Next
     End Sub
+
+    Private Function LoadImageCopy(ByVal SRC As System.IO.Stream) As Image
+        Using IMG As Image = System.Drawing.Image.FromStream(SRC)
+            Return New Bitmap(IMG)
+        End Using
+    End Function
 
     Public Sub IMGDSP()
         On Error GoTo ERR0
@@ -351,7 +358,9 @@ ERR1:
                 WZOOM = (P4 * 100) / PP4
             End If
 
+            Dim OLDIMG As Image = PIC1.Image
             PIC1.Image = New Bitmap(PIC1.Width, PIC1.Height)
+            If OLDIMG IsNot Nothing Then OLDIMG.Dispose()
             GRP = Graphics.FromImage(PIC1.Image)
 
             OICPN = New Rectangle(P1, P2, P3, P4)
