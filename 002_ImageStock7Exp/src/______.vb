@@ -335,6 +335,7 @@ Public Class 仮置きトレイ
             VSB1.Value = VV
         End If
         VSBSF = 0
+        If WSYSF = 1 Then VSB1_VALUESET()
 
         ' The title shows both scroll positions as "side1-side2".
         Text = VSB1.Value & "-" & VSB2.Value
@@ -356,6 +357,7 @@ Public Class 仮置きトレイ
             VSB2.Value = VV
         End If
         VSBSF = 0
+        If WSYSF = 1 Then VSB2_VALUESET()
         Text = VSB1.Value & "-" & VSB2.Value
     End Sub
 
@@ -858,7 +860,7 @@ Public Class 仮置きトレイ
                                     PICZW = CStr(DGV1.Item(2, PICNO1).Value)
                                 End If
                                 Dim PICPOPEN1 = New FileStream(PICZW, FileMode.Open, FileAccess.Read)
-                                PICIN.Image = Image.FromStream(PICPOPEN1)
+                                PICIN.Image = PICIN複製(Image.FromStream(PICPOPEN1))
                                 PICIN.Size = PICIN.Image.Size ' the fit below reads it (Mono sizes AutoSize late)
                                 PICPOPEN1.Close()
                                 PICPOPEN1.Dispose()
@@ -892,7 +894,9 @@ Public Class 仮置きトレイ
                                 ' The source is drawn stretched into a square W×H bitmap. The
                                 ' StretchImage box is sized W×H2 or W2×H, which brings back the
                                 ' original aspect ratio.
+                                Dim OLDPIC As Image = PIC(NO, M).Image
                                 PIC(NO, M).Image = New Bitmap(W, H)
+                                If OLDPIC IsNot Nothing Then OLDPIC.Dispose()
                                 Dim [g] As Graphics = Graphics.FromImage(PIC(NO, M).Image)
                                 Dim rectDest As New Rectangle(0, 0, W, H)
                                 Dim rectSrc As New Rectangle(0, 0, PICIN.Image.Width, PICIN.Image.Height)
@@ -917,7 +921,8 @@ D1:
         ' NON.JPG as the image.
         PICZW = PRGDIR & "\NON.JPG"
         Dim PICPOPEN2 = New FileStream(PICZW, FileMode.Open, FileAccess.Read)
-        PICIN.Image = Image.FromStream(PICPOPEN2)
+        PICIN.Image = PICIN複製(Image.FromStream(PICPOPEN2))
+        PICPOPEN2.Close()
         Resume Next
 D2:
         MsgBox("[画像表示1]ERR")
@@ -999,7 +1004,7 @@ D2:
                                     PICZW = CStr(DGV2.Item(2, PICNO2).Value)
                                 End If
                                 Dim PICPOPEN1 = New FileStream(PICZW, FileMode.Open, FileAccess.Read)
-                                PICIN.Image = Image.FromStream(PICPOPEN1)
+                                PICIN.Image = PICIN複製(Image.FromStream(PICPOPEN1))
                                 PICIN.Size = PICIN.Image.Size ' the fit below reads it (Mono sizes AutoSize late)
                                 PICPOPEN1.Close()
                                 PICPOPEN1.Dispose()
@@ -1024,7 +1029,9 @@ D2:
                                     PIC(NO, M).Width = W2
                                     PIC(NO, M).Height = H
                                 End If
+                                Dim OLDPIC As Image = PIC(NO, M).Image
                                 PIC(NO, M).Image = New Bitmap(W, H)
+                                If OLDPIC IsNot Nothing Then OLDPIC.Dispose()
                                 Dim [g] As Graphics = Graphics.FromImage(PIC(NO, M).Image)
                                 Dim rectDest As New Rectangle(0, 0, W, H)
                                 Dim rectSrc As New Rectangle(0, 0, PICIN.Image.Width, PICIN.Image.Height)
@@ -1048,7 +1055,8 @@ D1:
 
         PICZW = PRGDIR & "\NON.JPG"
         Dim PICPOPEN2 = New FileStream(PICZW, FileMode.Open, FileAccess.Read)
-        PICIN.Image = Image.FromStream(PICPOPEN2)
+        PICIN.Image = PICIN複製(Image.FromStream(PICPOPEN2))
+        PICPOPEN2.Close()
         Resume Next
 D2:
         MsgBox("[画像表示2]ERR")
@@ -1056,6 +1064,18 @@ D2:
         Resume Next
 
     End Sub
+
+    ''' <summary>
+    ''' Copies an image loaded from a stream into a standalone bitmap, so the stream can be closed,
+    ''' and releases the source and the previous PICIN image.
+    ''' </summary>
+    Private Function PICIN複製(ByVal SRC As Image) As Image
+        Dim OLDIMG As Image = PICIN.Image
+        Dim BMP As New Bitmap(SRC)
+        SRC.Dispose()
+        If OLDIMG IsNot Nothing Then OLDIMG.Dispose()
+        Return BMP
+    End Function
 
     Public Sub 窓1INSELCHK()
         Dim i As Integer
