@@ -72,7 +72,7 @@ Partial Public Class IPEPMOVE
         ' wins when both are held.
         If (Control.ModifierKeys And Keys.Control) = Keys.Control Then DRGKEY = 1
         If (Control.ModifierKeys And Keys.Shift) = Keys.Shift Then DRGKEY = 2
-        If (Control.ModifierKeys And Keys.Clear) = Keys.Clear Then DRGKEY = 3
+        If (Control.ModifierKeys And Keys.Alt) = Keys.Alt Then DRGKEY = 3
         MSX = Cursor.Position.X - Me.Location.X - 5
         MSY = Cursor.Position.Y - Me.Location.Y - 88
         MSCXOLD = e.ColumnIndex
