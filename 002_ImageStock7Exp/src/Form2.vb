@@ -49,9 +49,9 @@ Partial Public Class 窓2
                     Next
                     PICA(IY).BackColor = COL2
                     ' Converts the panel number to grid cells, e.g. PNLXC 4 and IY 6 give Y 1 and
-                    ' X 2.
+                    ' X 1.
                     Y = Int((IY - 1) / PNLXC)
-                    X = IY - Y * PNLXC
+                    X = IY - 1 - Y * PNLXC
                     BLKTBL(X, Y).Style.BackColor = Color.Pink
                     ' INSEL is recounted from the marks instead of trusted, so it always equals
                     ' the rows with C08 above 0.
@@ -70,7 +70,7 @@ Partial Public Class 窓2
                     Next
                     PICA(IY).BackColor = COL
                     Y = Int((IY - 1) / PNLXC)
-                    X = IY - Y * PNLXC
+                    X = IY - 1 - Y * PNLXC
                     BLKTBL(X, Y).Style.BackColor = Color.White
                     B = 0
                     ' Orders above the one removed move down by one so the numbers stay 1..n, e.g.
@@ -585,7 +585,7 @@ L0:
                 ' VSBSF is raised around the assignment so the nested ValueChanged skips
                 ' VSBCNG_EX; e.g. BBTBLBAK 9 and PNLXC 4 give 3.25, stored as 3.
                 VSBSF = 1
-                VSB.Value = BBTBLBAK / PNLXC + 1
+                VSB.Value = Int(BBTBLBAK / PNLXC) + 1
                 VSBSF = 0
             End If
             ' Redraws at once only when no drag is in progress, no timer is pending and a wheel or
