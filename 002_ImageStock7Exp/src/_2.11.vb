@@ -538,9 +538,11 @@ LOOP6:
                 If MD > 0 Then Catalog.PIC0.Image.Save(Replace(WORKDIR(窓NO) & "\" & FNAME, "\", IO.Path.DirectorySeparatorChar))
                 Catalog.PIC1.Image.Save(Replace(WORKDIR(窓NO) & "\" & w1, "\", IO.Path.DirectorySeparatorChar))
 
-                w2 = IO.File.GetLastWriteTime(w6 & "\" & FNAME)
+                Dim srcPath As String = w6 & "\" & FNAME
+                If MD > 0 Then srcPath = WORKDIR(窓NO) & "\" & FNAME
+                w2 = IO.File.GetLastWriteTime(srcPath)
                 BUFF(4, i).Value = w2
-                TOUROKU = New System.IO.FileInfo(w6 & "\" & FNAME)
+                TOUROKU = New System.IO.FileInfo(srcPath)
                 FILEL = TOUROKU.Length
                 w2 = Int(FILEL)    'サイズ
                 BUFF(5, i).Value = w2    'サイズ
