@@ -929,6 +929,10 @@ Public Class Pane2Tests
         CallMember(W, "名前連番変更ToolStripMenuItem_Click", W, EventArgs.Empty)
         Assert.True(IO.File.Exists(IO.Path.Combine(d, "a.jpg")))
         Assert.Equal("a.jpg", W.BUFF("C03", 0).Value)
+        ' The failure is told and the batch ends as a whole run does.
+        Assert.Contains("[連番変更ERR1]ERR", Said)
+        Assert.False(W.処理中.Visible)
+        Assert.False(W.PROCBAR.Visible)
     End Sub
 
     <Fact>

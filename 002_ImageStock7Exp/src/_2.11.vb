@@ -247,8 +247,8 @@ Partial Public Class 窓2
                 ' avoid a name already used in the target folder.
                 w6 = Microsoft.VisualBasic.Strings.Left(FNAME, Len(FNAME) - 4)
 
-                ' Each file step gets its own handler; a failed copy or delete leaves the sub, so
-                ' the original is not deleted after a failed copy.
+                ' Each file step gets its own handler and a failed step is retried. A copy that
+                ' keeps failing ends the batch, so the original is not deleted.
                 On Error GoTo LOOP0
                 FileCopy(wa1 & "\" & w4 & w5, wa0 & "\" & w6 & w5)
                 On Error GoTo LOOP1
@@ -286,7 +286,7 @@ Partial Public Class 窓2
 
             End If
         Next
-
+LOOPEND:
         PROCBAR.Visible = False
 
         FileListBox1.Refresh()
@@ -308,21 +308,21 @@ Partial Public Class 窓2
         処理中消去()
         Exit Sub
 
-' wrc counts failures across all six handlers together; below 100 the sub is left.
+' wrc counts failures across all six handlers together; below 100 the step is retried.
 LOOP0:
         If wrc < 100 Then
             wrc = wrc + 1
-            Exit Sub
+            Resume
         Else
             MsgBox("[連番変更ERR1]ERR")
             wrc = 0
-            Resume Next
+            Resume LOOPEND
         End If
 
 LOOP1:
         If wrc < 100 Then
             wrc = wrc + 1
-            Exit Sub
+            Resume
         Else
             MsgBox("[連番変更ERR2]ERR")
             wrc = 0
@@ -332,7 +332,7 @@ LOOP1:
 LOOP2:
         If wrc < 100 Then
             wrc = wrc + 1
-            Exit Sub
+            Resume
         Else
             MsgBox("[連番変更ERR3]ERR")
             wrc = 0
@@ -342,7 +342,7 @@ LOOP2:
 LOOP3:
         If wrc < 100 Then
             wrc = wrc + 1
-            Exit Sub
+            Resume
         Else
             MsgBox("[連番変更ERR4]ERR")
             wrc = 0
@@ -352,7 +352,7 @@ LOOP3:
 LOOP4:
         If wrc < 100 Then
             wrc = wrc + 1
-            Exit Sub
+            Resume
         Else
             MsgBox("[連番変更ERR5]ERR")
             wrc = 0
@@ -362,7 +362,7 @@ LOOP4:
 LOOP5:
         If wrc < 100 Then
             wrc = wrc + 1
-            Exit Sub
+            Resume
         Else
             MsgBox("[連番変更ERR6]ERR")
             wrc = 0
