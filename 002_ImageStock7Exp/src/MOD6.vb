@@ -106,9 +106,8 @@ Partial Public Class 窓2
         Dim I As Integer
         残TXSZ非表示2 = 0
         For I = STADR To 400
-            ' Stops at the first size box that is already hidden, so only the unbroken run of
-            ' visible boxes starting at STADR is hidden.
-            If TXSZ(I).Visible = False Then Exit For
+            ' A box already hidden is skipped, and the boxes after it are still hidden.
+            If TXSZ(I).Visible = False Then Continue For
             TXSZ(I).Visible = False
         Next I
 
