@@ -289,6 +289,7 @@ Partial Public Class 窓2
         Dim fi As System.IO.FileInfo
         Dim sz As Long
         Dim f As Integer
+        Dim CPERR As Integer
         On Error GoTo ERR_EXIT
         For j = 1 To FDT.Length
             On Error GoTo ERR_EXIT
@@ -316,6 +317,7 @@ Partial Public Class 窓2
             ' Each handler shows the error and resumes at the next statement, so one failing file
             ' does not stop the loop.
             On Error GoTo ERR_FILECOPY
+            CPERR = 0
             FileCopy(FDT(BKBUFFC), PDIR(窓NO) & "\" & FNAME)
             On Error GoTo ERR_EXIT
             BKBUFF.Item(0, BKBUFFC).Value = BKBUFFC + 1
@@ -343,8 +345,8 @@ Partial Public Class 窓2
             BKBUFF.Item(17, BKBUFFC).Value = 0
             On Error GoTo ERR_FILEKILL
             ' A move is a copy followed by deleting the source. The source is deleted only when
-            ' WMDCOPY is 0 and only after the copy has been attempted.
-            If WMDCOPY = 0 Then
+            ' WMDCOPY is 0 and the copy succeeded.
+            If WMDCOPY = 0 And CPERR = 0 Then
                 Kill(FDT(BKBUFFC))
             End If
             BKBUFFC = BKBUFFC + 1
@@ -388,7 +390,7 @@ Partial Public Class 窓2
                     Me.Text = fn
                     '-----------------------------------------------------------------------------------------------
                     If FNAME = "003 (2).jpg" Then
-                        Stop
+                        If System.Diagnostics.Debugger.IsAttached Then Stop
                         i = 0
                     End If
                     If m > 0 Then
@@ -472,6 +474,7 @@ ERR_EXIT:
 ERR_FILECOPY:
         MsgBox("[PDTtoBKBUF]ファイルCOPYERR")
         MsgBox(Err.Number & " " & Err.Description)
+        CPERR = 1
         Resume Next
 ERR_FILEKILL:
         MsgBox("[PDTtoBKBUF]ファイル削除ERR")
