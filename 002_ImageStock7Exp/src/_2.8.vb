@@ -34,6 +34,7 @@ Partial Public Class 窓2
 
         '''Rename対象capion
         Dim fdt_cbrf01 As String
+        Dim CPERR As Integer
 
         For i = 0 To CNT - 1
 
@@ -146,6 +147,7 @@ Partial Public Class 窓2
                 CPCATNAME = Strings.Right(FNAME, 4)
                 CPFDIR = Strings.Left(FDT, Len(FDT) - 4)
 
+                CPERR = 0
                 On Error GoTo ERR2
 
                 FileCopy(CPFDIR1 & "\" & FDT, FDIR & "\" & FNAME)
@@ -183,9 +185,9 @@ Partial Public Class 窓2
                 End If
 
 
-                ' Move is copy then delete. The source image and catalog are deleted only after
-                ' both copies have been attempted.
-                If MODE = 0 Then
+                ' Move is copy then delete. The source image and catalog are deleted only when
+                ' the image copy succeeded.
+                If MODE = 0 And CPERR = 0 Then
                     Kill(CPFDIR1 & "\" & FDT) 'na
                     Kill(CPFDIR1 & "\ISVCatalog\" & CPFDIR & ".ctg") 'na
                 End If
@@ -210,6 +212,7 @@ ERR1:
         MsgBox("[自SELtoBKBUF]ERR")
         Resume Next
 ERR2:
+        CPERR = 1
         MsgBox("[自SELtoBKBUF]ImageCOPYERR")
         MsgBox(Err.Number & " " & Err.Description)
         Resume Next
@@ -660,6 +663,8 @@ ERR2:
 
                 Else
                     MsgBox("[DROPEX2:NEWINO]ERROR NEW IMAGE NO=0 Image.isdが壊れています。設定MENUにて修正を行って下さい。")
+                    CATALOG_CLOSE()
+                    CATBUSY = 0
                     Exit Sub
                 End If
 
