@@ -202,6 +202,14 @@ Partial Public Class 窓1
                     WFN2 = NEWFNAME(WFN, CCC & ".ctg")
                     WFN = WFN & "\" & WFN2
                 End If
+                ' The image name that follows from WFN2 must also be free in the target folder.
+                Do While Dir(ListBox4.Items(BKBUFF(16, i).Value) & "\" & Microsoft.VisualBasic.Left(WFN2, Len(WFN2) - 4) & Microsoft.VisualBasic.Right(WWW, 4), FileAttribute.Normal) <> ""
+                    WFN2 = NEWFNAME(ListBox4.Items(BKBUFF(16, i).Value), Microsoft.VisualBasic.Left(WFN2, Len(WFN2) - 4) & Microsoft.VisualBasic.Right(WWW, 4))
+                    WFN2 = Microsoft.VisualBasic.Left(WFN2, Len(WFN2) - 4) & ".ctg"
+                    WFN = ListBox4.Items(BKBUFF(16, i).Value) & "\ISVCatalog"
+                    If Dir(WFN & "\" & WFN2, FileAttribute.Normal) <> "" Then WFN2 = NEWFNAME(WFN, WFN2)
+                    WFN = WFN & "\" & WFN2
+                Loop
                 ' Each move is a copy followed by a delete, so a failed copy leaves the source
                 ' file in place.
                 FileCopy(EEE, WFN)
