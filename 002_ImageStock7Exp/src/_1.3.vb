@@ -160,6 +160,7 @@ Partial Public Class 窓1
         Dim FN As String
         Dim XY As String
         Dim g1 As System.Drawing.Graphics
+        Dim OLDIMG As System.Drawing.Image
         Dim sx As Integer
         Dim sy As Integer
         Dim sw As Integer
@@ -347,7 +348,11 @@ Partial Public Class 窓1
                                         ' The whole loaded image is stretched into a new sw by sh
                                         ' bitmap; StretchImage then restores the aspect through
                                         ' the size set above.
+                                        OLDIMG = PIC(WF).Image
                                         PIC(WF).Image = New System.Drawing.Bitmap(sw, sh)
+                                        If Not OLDIMG Is Nothing AndAlso Not OLDIMG Is PIC(401).Image Then
+                                            OLDIMG.Dispose()
+                                        End If
                                         g1 = System.Drawing.Graphics.FromImage(PIC(WF).Image)
                                         src = New System.Drawing.Rectangle(0, 0, sw, sh)
                                         dst = New System.Drawing.Rectangle(0, 0, PICIN.Image.Width, PICIN.Image.Height)
@@ -472,6 +477,7 @@ Partial Public Class 窓1
         Exit Sub
 ' Shows the error number and description, then leaves the routine.
 Err01:
+        If Not FS Is Nothing Then FS.Close()
         MsgBox("[画像表示]ERR ISBの再読み込みを行って下さい。")
         MsgBox(Err.Number & " " & Err.Description)
         Exit Sub
@@ -608,7 +614,7 @@ Err01:
                             ' xxo Left+2
                             ' xxo Top-2
                             ' ooo
-                            If (L = 1) And (Q > 1) Then
+                            If (L = 1) And (Q > 0) Then
                                 ' In the first column, the left side joins when the previous group
                                 ' in BBTBL has the same code, unless the run has already joined
                                 ' downward.
