@@ -2,7 +2,7 @@ Imports Xunit
 Imports ImageStock7Exp
 Imports ImageStock7Exp.IS標準Module1
 
-' ImageStock's dialogs (issue 7), each through the 窓1 job that opens it, on a folder of images
+' ImageStock's dialogs, each through the 窓1 job that opens it, on a folder of images
 ' the test makes; the dialogs are answered as a user would, from WhenShown. Jobs that Pane1Tests
 ' already runs through 名前入力 and 連番入力 are not repeated here, only their cancel.
 Public Class DialogTests
