@@ -355,6 +355,7 @@ Partial Public Class 窓2
         Call 処理中消去()
         Exit Sub
 L0:
+        処理中消去()
         MsgBox("[フォルダ貼付]ERROR")
         MsgBox(Err.Number & " " & Err.Description)
     End Sub
