@@ -167,6 +167,9 @@ Public Class Pane1Tests
         Answers.Enqueue("OK")
         Menu("ファイル貼付")
         Assert.True(IO.File.Exists(P("A", "a_1.jpg")))
+        ' A link file that is there clashes too.
+        IO.File.WriteAllText(P("A", "l.lkd"), "")
+        Assert.Equal(1, FNAMECHK(P("A"), "l.lkd"))
         NoFaults()
     End Sub
 

@@ -728,12 +728,21 @@ err_catch:
 
         CH(0, 7) = "LKF"
         CH(1, 7) = "LKf"
-        CH(2, 7) = "lkF"
+        CH(2, 7) = "LkF"
         CH(3, 7) = "Lkf"
         CH(4, 7) = "lKF"
         CH(5, 7) = "lKf"
         CH(6, 7) = "lkF"
         CH(7, 7) = "lkf"
+
+        CH(0, 8) = "DIR"
+        CH(1, 8) = "DIr"
+        CH(2, 8) = "DiR"
+        CH(3, 8) = "Dir"
+        CH(4, 8) = "dIR"
+        CH(5, 8) = "dIr"
+        CH(6, 8) = "diR"
+        CH(7, 8) = "dir"
 
         CH(0, 9) = "CTG"
         CH(1, 9) = "CTg"
@@ -765,17 +774,17 @@ err_catch:
             End If
 
             If W1 = "dir" Or W1 = "DIR" Then
-                W4 = 8
+                W4 = 9
             End If
 
             If W1 = "lkd" Or W1 = "LKD" Then
-                W4 = 5
-            End If
-            If W1 = "lkb" Or W1 = "LKB" Then
                 W4 = 6
             End If
-            If W1 = "lkf" Or W1 = "LKF" Then
+            If W1 = "lkb" Or W1 = "LKB" Then
                 W4 = 7
+            End If
+            If W1 = "lkf" Or W1 = "LKF" Then
+                W4 = 8
             End If
 
 
@@ -791,7 +800,7 @@ err_catch:
 
         WRET = 0
 
-        ' For bmp, jpg and ctg, each of the eight case spellings in CH is probed.
+        ' Each of the eight case spellings in the type's CH column (W4 - 1) is probed.
         If W4 > 0 Then
             For W3 = 0 To 7
                 LBSTR = LFNAME & "." & CH(W3, W4 - 1)
