@@ -71,6 +71,13 @@ Public Class IMGDSP3Tests
         Assert.Equal("Zoom:" & fit & "%", F.LB1.Text)
         Drop()
         Assert.Equal(3, F.ListBox1.Items.Count)
+        ' A folder is no image: the viewer says so, and the next image still opens.
+        Using boxes As New MsgBoxAnswerer
+            Drop(D, A)
+            F.BTN2.PerformClick()
+            Assert.Equal({D & " 処理出来ません"}, boxes.Said)
+        End Using
+        Assert.Equal("[2/2]a.jpg", F.Text)
     End Sub
 
     <Fact>

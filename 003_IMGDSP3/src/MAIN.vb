@@ -581,14 +581,23 @@ Public Class MAIN
     Public Sub FLOAD(ByVal SELNO As Integer)      'MCP
         Dim PFS As FileStream
 
-        ' A missing file, an index out of range or a non-image file throws here. No handling is
-        ' shown, so the exception goes to the caller.
-        PFS = New FileStream(ListBox1.Items(SELNO), FileMode.Open, FileAccess.Read)
-        PIC0.Image = Image.FromStream(PFS)
+        ' The image is copied, as one read from a stream needs the stream open while it lives.
+        ' An entry that can't be read (a folder, no image, gone) is said and shown blank.
+        Try
+            PFS = New FileStream(ListBox1.Items(SELNO), FileMode.Open, FileAccess.Read)
+            Using SIMG As Image = Image.FromStream(PFS)
+                PIC0.Image = New Bitmap(SIMG)
+            End Using
+        Catch ex As Exception
+            MsgBox(ListBox1.Items(SELNO) & " 処理出来ません")
+            PIC0.Image = New Bitmap(1, 1)
+        End Try
         ' Mono does not auto-size a hidden PictureBox; the fit and scroll math read PIC0's size.
         PIC0.Size = PIC0.Image.Size
-        PFS.Close()
-        PFS.Dispose()
+        If PFS IsNot Nothing Then
+            PFS.Close()
+            PFS.Dispose()
+        End If
     End Sub
 
     Public Sub 画面設定()       'MCP
