@@ -154,6 +154,22 @@ Public Class Pane2Tests
     End Sub
 
     <Fact>
+    Public Sub MultiDirExpandingTheDriveListsItsRoot()
+        Dim d = TwoFolders()
+        Dim root As String = ""
+        WhenReady(Of MultiDIR)(Function(f) f.WSYSF = 1,
+                               Sub(f)
+                                   f.TreeDIR.Nodes(0).Collapse()
+                                   f.TreeDIR.Nodes(0).Expand()
+                                   root = f.FileListBox1.Path
+                                   f.Button2.PerformClick()
+                               End Sub)
+        CallMember(W, "フォルダマルチ選択ToolStripMenuItem_Click", W, EventArgs.Empty)
+        Assert.Equal(IO.Path.GetPathRoot(d), root)
+        Assert.Empty(Errs)
+    End Sub
+
+    <Fact>
     Public Sub TrayMarksOnlyTheImageOfTheSameFolder()
         TwoFolders()
         MultiDir(Sub(f) f.Button1.PerformClick())

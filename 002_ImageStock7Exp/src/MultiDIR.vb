@@ -73,7 +73,8 @@ Public Class MultiDIR
     ''' <summary>
     ''' Walks the path in 窓TreeDIR(窓NO) one segment at a time. Each match is made SelectedNode,
     ''' which raises AfterSelect and loads that node's children, so the next segment can be found
-    ''' among them. SNODE is assigned only when the last segment matches.
+    ''' among them. SNODE is the node of the last segment, or of the drive for a bare drive root.
+    ''' Names are matched in any case, as the file system does.
     ''' </summary>
     Sub TREEDIR指定展開呼出()
         Dim WSTR, WDIR As String
@@ -86,7 +87,7 @@ Public Class MultiDIR
         ' A platform path "/a/b" is walked as "\a\b": the root node "/" stands for "" (FullPathEXG).
         WDIR = Replace(窓TreeDIR(窓NO), "/", "\")   '指定ディレクトリ
         ' The trailing "\" is dropped, so "D:\Stock\A\" is walked as "D:", "Stock", then the last
-        ' segment "A". A bare drive root like "D:\" leaves no "\", so nothing is matched.
+        ' segment "A". A bare drive root like "D:\" leaves no "\": "D:" is then matched as a drive.
         If Microsoft.VisualBasic.Right(WDIR, 1) = "\" Then WDIR = Microsoft.VisualBasic.Left(WDIR, Len(WDIR) - 1)
         For I = 1 To Len(WDIR)
             If Mid(WDIR, I, 1) = "\" Then
@@ -99,8 +100,6 @@ Public Class MultiDIR
                     WSTRU = WSTR.ToUpper
                     For Each WNODE In TreeDIR.Nodes
                         WPATH = FullPathEXG(WNODE.Text)
-                        ' Only the drive segment is also tried in upper case. Deeper segments must
-                        ' match the node name exactly, case included.
                         If WPATH = WSTR Or WPATH = WSTRU Then
                             TreeDIR.SelectedNode = WNODE
                             TreeDIR.Focus()
@@ -112,7 +111,7 @@ Public Class MultiDIR
                     For Each WNODE In TreeDIR.SelectedNode.Nodes
                         Dim WPATH As String
                         WPATH = FullPathEXG(WNODE.Text)
-                        If WPATH = WSTR Then
+                        If WPATH.ToUpper = WSTR.ToUpper Then
                             TreeDIR.SelectedNode = WNODE
                             TreeDIR.Focus()
                             CNT = CNT + 1
@@ -131,12 +130,18 @@ Public Class MultiDIR
             For Each WNODE In TreeDIR.SelectedNode.Nodes
                 Dim WPATH As String
                 WPATH = FullPathEXG(WNODE.Text)
-                If WPATH = WSTR Then
+                If WPATH.ToUpper = WSTR.ToUpper Then
                     TreeDIR.SelectedNode = WNODE
                     TreeDIR.Focus()
                     SNODE = WNODE
                     Exit For
                 End If
+            Next
+            TreeDIR.SelectedNode = SNODE
+            TreeDIR.Focus()
+        Else
+            For Each WNODE In TreeDIR.Nodes
+                If FullPathEXG(WNODE.Text).ToUpper = WDIR.ToUpper Then SNODE = WNODE
             Next
             TreeDIR.SelectedNode = SNODE
             TreeDIR.Focus()
@@ -329,7 +334,10 @@ Public Class MultiDIR
         ' 現在ノード位置のフルパスを取得する。
         If e.Node.Level = 0 Then WWDIR2 = WWDIR2 & "\"
         窓TreeDIR(窓NO) = WWDIR2
-        FILELIST表示(FullPathEXG(WWDIR))
+        ' As in AfterSelect, a drive gets its "\": "C:" alone names the drive's current folder.
+        WWDIR = FullPathEXG(WWDIR)
+        If e.Node.Level = 0 Then WWDIR = WWDIR & "\"
+        FILELIST表示(WWDIR)
         '処理中消去
         処理中消去()
     End Sub
