@@ -254,6 +254,9 @@ Public Class Pane1Tests
         MakeImage(P("z.jpg"), 10, 10, Color.Red)
         MakeImage(P("m.jpg"), 30, 30, Color.Red)
         MakeImage(P("b.jpg"), 20, 20, Color.Red)
+        IO.File.SetLastWriteTime(P("z.jpg"), New Date(2025, 1, 5, 9, 0, 0))
+        IO.File.SetLastWriteTime(P("m.jpg"), New Date(2024, 12, 1, 10, 0, 0))
+        IO.File.SetLastWriteTime(P("b.jpg"), New Date(2024, 12, 1, 9, 30, 0))
         OpenFolder(D)
         W.TC.SelectedIndex = 1
         Pump(300)
@@ -265,6 +268,10 @@ Public Class Pane1Tests
         Pump(100)
         Assert.Equal("z.jpg b.jpg m.jpg", order())
         Assert.Equal("z.jpg", W.TXNA(1).Text)
+        ' 更新順: by time, across years and hours.
+        W.SORTBOX.SelectedIndex = 4
+        Pump(100)
+        Assert.Equal("b.jpg m.jpg z.jpg", order())
         ' The aspect sort keeps its own label (it sorts on C15, as SPCode順 does).
         W.SORTBOX.SelectedIndex = 8
         Pump(100)

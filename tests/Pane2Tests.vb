@@ -596,6 +596,9 @@ Public Class Pane2Tests
     <Fact>
     Public Sub SortByNameThenByWidth()
         Dim d = ImageFolder()
+        IO.File.SetLastWriteTime(IO.Path.Combine(d, "a.jpg"), New Date(2025, 1, 5, 9, 0, 0))
+        IO.File.SetLastWriteTime(IO.Path.Combine(d, "b.jpg"), New Date(2024, 12, 1, 9, 30, 0))
+        IO.File.SetLastWriteTime(IO.Path.Combine(d, "c.bmp"), New Date(2024, 12, 1, 10, 0, 0))
         ShowImages(d)
         W.SORTBOX.SelectedIndex = 3
         Pump(100)
@@ -604,6 +607,10 @@ Public Class Pane2Tests
         Pump(100)
         Assert.Equal("b.jpg:0 a.jpg:0 c.bmp:0", Rows())
         Assert.Equal("b.jpg", W.TXNA(1).Text)
+        ' 更新順: by time, across years and hours.
+        W.SORTBOX.SelectedIndex = 4
+        Pump(100)
+        Assert.Equal("b.jpg:0 c.bmp:0 a.jpg:0", Rows())
         W.SORTBOX.SelectedIndex = 0
         Pump(100)
     End Sub

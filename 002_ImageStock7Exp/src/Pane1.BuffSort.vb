@@ -284,7 +284,7 @@ Partial Public Class 窓1
                     BUFF("C01", IMGCNT).Value = 0
                     BUFF("C02", IMGCNT).Value = IMGCNT + 1
                     BUFF("C03", IMGCNT).Value = IMGTITLE
-                    FDATE = File.GetLastWriteTime(PDIRBK(窓NO) + "\" + IMGTITLE)
+                    FDATE = Format(File.GetLastWriteTime(PDIRBK(窓NO) + "\" + IMGTITLE), "yyyy/MM/dd HH:mm:ss")
                     BUFF("C04", IMGCNT).Value = FDATE
                     IFI = New FileInfo(PDIRBK(窓NO) + "\" + IMGTITLE)
                     FILESIZE = IFI.Length

@@ -426,7 +426,7 @@ Partial Public Class 窓1
                             ' per newly registered file.
                             BKBUFF.Item(2, BKBUFFC).Value = BLKENDD
                             BKBUFF.Item(3, BKBUFFC).Value = WFN
-                            DTIME = IO.File.GetLastWriteTime(WFDIR & "\" & WFN)
+                            DTIME = Format(IO.File.GetLastWriteTime(WFDIR & "\" & WFN), "yyyy/MM/dd HH:mm:ss")
                             BKBUFF.Item(4, BKBUFFC).Value = DTIME
                             Dim info As New IO.FileInfo(WFDIR & "\" & WFN)
                             FLEN = info.Length
@@ -509,7 +509,7 @@ Partial Public Class 窓1
                         Catalog.TX2.Text = WFILE
                         Me.Text = WFILE
                         If K > 0 Then
-                            WFN = IO.File.GetLastWriteTime(FDIR & "\" & FNAME)
+                            WFN = Format(IO.File.GetLastWriteTime(FDIR & "\" & FNAME), "yyyy/MM/dd HH:mm:ss")
                             BKBUFF.Item(4, J).Value = WFN
                             Dim info As New IO.FileInfo(FDIR & "\" & FNAME)
                             FLEN = info.Length

@@ -445,7 +445,7 @@ Partial Public Class 窓1
 
             ' Date and size are read from the source path, so these reads must stay ahead of the
             ' Kill below, which removes that file on a move.
-            FDT3 = System.IO.File.GetLastWriteTime(FDT(BKBUFFC))
+            FDT3 = Format(System.IO.File.GetLastWriteTime(FDT(BKBUFFC)), "yyyy/MM/dd HH:mm:ss")
 
             BKBUFF.Item(4, BKBUFFC).Value = FDT3
 

@@ -393,7 +393,7 @@ JIKKOU7:
                 ' Columns 5, 6, 7, 9, 10 and 11 are what the block and duplicate matching compare.
                 Dim srcPath As String = fname2 & "\" & FNAME
                 If MD > 0 Then srcPath = WORKDIR(窓NO) & "\" & FNAME
-                Fkey = System.IO.File.GetLastWriteTime(srcPath)
+                Fkey = Format(System.IO.File.GetLastWriteTime(srcPath), "yyyy/MM/dd HH:mm:ss")
                 BUFF(4, i).Value = Fkey
                 dinfo = New System.IO.FileInfo(srcPath)
                 size = dinfo.Length

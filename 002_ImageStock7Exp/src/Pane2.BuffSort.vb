@@ -288,8 +288,8 @@ Partial Public Class 窓2
                     BUFF("C01", IMGCNT).Value = 0 'blkAdr
                     BUFF("C02", IMGCNT).Value = IMGCNT + 1 'lineAdr
                     BUFF("C03", IMGCNT).Value = IP
-                    ' The Date is turned into text using the current culture's format.
-                    WDAY = File.GetLastWriteTime(IS標準Module1.PDIRBK(窓NO) & "\" & IP)
+                    ' The date is kept as text that sorts in time order: year first, hours padded.
+                    WDAY = Format(File.GetLastWriteTime(IS標準Module1.PDIRBK(窓NO) & "\" & IP), "yyyy/MM/dd HH:mm:ss")
                     BUFF("C04", IMGCNT).Value = WDAY
                     Dim FILEobj As New FileInfo(IS標準Module1.PDIRBK(窓NO) & "\" & IP)
                     WSIZE = FILEobj.Length

@@ -570,7 +570,7 @@ Partial Public Class 窓2
                         'FILE名
                         Me.BKBUFF.Item(3, Me.BKBUFFC).Value = IMGFLNAME
                         '日時
-                        WDATE = System.IO.File.GetLastWriteTime(WFDIR & "\" & IMGFLNAME)
+                        WDATE = Format(System.IO.File.GetLastWriteTime(WFDIR & "\" & IMGFLNAME), "yyyy/MM/dd HH:mm:ss")
                         Me.BKBUFF.Item(4, Me.BKBUFFC).Value = WDATE
                         'サイズ
                         FI = New System.IO.FileInfo(WFDIR & "\" & IMGFLNAME)
@@ -679,7 +679,7 @@ Partial Public Class 窓2
 
                     If K > 0 Then
                         'date
-                        WDATE = System.IO.File.GetLastWriteTime(FDIR & "\" & FNAME)
+                        WDATE = Format(System.IO.File.GetLastWriteTime(FDIR & "\" & FNAME), "yyyy/MM/dd HH:mm:ss")
                         Me.BKBUFF.Item(4, L).Value = WDATE
                         'サイズ
                         FI2 = New System.IO.FileInfo(FDIR & "\" & FNAME)

@@ -325,7 +325,7 @@ Partial Public Class 窓2
             ' Column 2 is the row number, zero-padded to four digits. Row 0 gives "0001".
             BKBUFF.Item(2, BKBUFFC).Value = Strings.Right("0000" & CStr(BKBUFFC + 1), 4)
             BKBUFF.Item(3, BKBUFFC).Value = FNAME
-            sdt = System.IO.File.GetLastWriteTime(FDT(BKBUFFC))
+            sdt = Format(System.IO.File.GetLastWriteTime(FDT(BKBUFFC)), "yyyy/MM/dd HH:mm:ss")
             BKBUFF.Item(4, BKBUFFC).Value = sdt
             fi = New System.IO.FileInfo(FDT(BKBUFFC))
             sz = fi.Length

@@ -540,7 +540,7 @@ LOOP6:
 
                 Dim srcPath As String = w6 & "\" & FNAME
                 If MD > 0 Then srcPath = WORKDIR(窓NO) & "\" & FNAME
-                w2 = IO.File.GetLastWriteTime(srcPath)
+                w2 = Format(IO.File.GetLastWriteTime(srcPath), "yyyy/MM/dd HH:mm:ss")
                 BUFF(4, i).Value = w2
                 TOUROKU = New System.IO.FileInfo(srcPath)
                 FILEL = TOUROKU.Length
