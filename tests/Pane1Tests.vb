@@ -434,6 +434,11 @@ Public Class Pane1Tests
         Assert.True(IO.File.Exists(P("y.jpg")))
         Assert.False(IO.File.Exists(y))
         Assert.Equal(5, W.BUFF.Rows.Count)
+        ' A copy that fails (the file is gone by then) is said and adds no row.
+        DropFiles(5, MakeImage(IO.Path.Combine(o, "w.jpg"), 30, 30, Color.Red), IO.Path.Combine(o, "gone.jpg"))
+        Assert.Equal(6, W.BUFF.Rows.Count)
+        Assert.Contains("[PDTtoBKBUF]ファイルCOPYERR", Said)
+        Said.Clear()
         NoFaults()
     End Sub
 

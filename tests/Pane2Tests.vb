@@ -469,6 +469,10 @@ Public Class Pane2Tests
         Assert.Equal(5, W.BUFF.Rows.Count)
         Assert.True(IO.File.Exists(t))
         Assert.Empty(Said)
+        ' A copy that fails (the file is gone by then) is said and adds no row.
+        DropFiles(5, MakeImage(IO.Path.Combine(o, "w.jpg"), 30, 30, Color.Red), IO.Path.Combine(o, "gone.jpg"))
+        Assert.Equal(6, W.BUFF.Rows.Count)
+        Assert.Contains("[PDTtoBKBUF]ファイルCOPYERR", Said)
         Assert.Empty(Errs)
     End Sub
 

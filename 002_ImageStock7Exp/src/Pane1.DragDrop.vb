@@ -431,6 +431,8 @@ Partial Public Class 窓1
 
             CPERR = 0
             FileCopy(FDT(BKBUFFC), PDIR(窓NO) & "\" & FNAME)
+            ' A file that was not copied gets no row: its row stays blank, and blank rows are skipped.
+            If CPERR = 1 Then GoTo NEXTFILE
 
             On Error GoTo ERR1
             BKBUFF.Item(0, BKBUFFC).Value = (BKBUFFC + 1)
@@ -480,6 +482,7 @@ Partial Public Class 窓1
                 Kill(FDT(BKBUFFC))
             End If
 
+NEXTFILE:
             BKBUFFC = BKBUFFC + 1
 
         Next

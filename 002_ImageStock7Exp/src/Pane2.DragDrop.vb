@@ -319,6 +319,8 @@ Partial Public Class 窓2
             On Error GoTo ERR_FILECOPY
             CPERR = 0
             FileCopy(FDT(BKBUFFC), PDIR(窓NO) & "\" & FNAME)
+            ' A file that was not copied gets no row: its row stays blank, and blank rows are skipped.
+            If CPERR = 1 Then GoTo NEXTFILE
             On Error GoTo ERR_EXIT
             BKBUFF.Item(0, BKBUFFC).Value = BKBUFFC + 1
             BKBUFF.Item(1, BKBUFFC).Value = 0
@@ -349,6 +351,7 @@ Partial Public Class 窓2
             If WMDCOPY = 0 And CPERR = 0 Then
                 Kill(FDT(BKBUFFC))
             End If
+NEXTFILE:
             BKBUFFC = BKBUFFC + 1
         Next j
         FDIR = PDIR(窓NO)
@@ -430,9 +433,9 @@ Partial Public Class 窓2
         skx = 0
         If MODE = 1 Then
             For j = 0 To BKBUFF.Rows.Count - 1
-                ' Only rows with column 1 equal to 0 are registered, and every row added above has
-                ' 0.
-                If BKBUFF.Item(1, j).Value = 0 Then
+                ' Only filled rows with column 1 equal to 0 are registered, and every row filled
+                ' above has 0.
+                If BKBUFF.Item(0, j).Value > 0 And BKBUFF.Item(1, j).Value = 0 Then
                     dbx = NEWINO()
                     DBF(4, 1) = dbx
                     skx = dbx
